@@ -285,7 +285,7 @@ namespace Updater
             foreach (string src in fichiers)
             {
                 fait += 1;
-                string rel = src.Substring(source.Length).TrimStart('\\');
+                string rel = src.Substring(source.Length).TrimStart('\\', '/');
                 if (string.Equals(rel, ownExe, System.StringComparison.OrdinalIgnoreCase)
                     || string.Equals(rel, "Updater.exe", System.StringComparison.OrdinalIgnoreCase)
                     || string.Equals(rel, "Updater.json", System.StringComparison.OrdinalIgnoreCase))

@@ -8,7 +8,7 @@ Module Bio
     ''' </summary>
     Function RepBio(ByVal T As String, ByVal S As String, ByVal P As String)
 
-        RepBio = Replace(Expression:=T, Find:=S, Replace:=P)
+        RepBio = Replace(Expression:=T, Find:=S, Replacement:=P)
 
     End Function
 

@@ -48,10 +48,10 @@ Module ChLettre
             chaine = ""
             Decompose(nb) 'Appel de la fonction de décomposition
             'Elimination des espaces en trop
-            chaine = Replace(Expression:=chaine, Find:="  ", Replace:=" ")
+            chaine = Replace(Expression:=chaine, Find:="  ", Replacement:=" ")
             ' For 42, "Quarante-" is followed by " Deux", and this joins them into
             ' "Quarante-Deux".
-            chaine = Replace(Expression:=chaine, Find:="- ", Replace:="-")
+            chaine = Replace(Expression:=chaine, Find:="- ", Replacement:="-")
             NBLT = chaine
         End If
     End Function

@@ -15,7 +15,7 @@ Module DB
 
         Try
             ' CORRECTION : Le chemin est maintenant construit dynamiquement
-            Dim bakPath As String = Path.Combine(Application.StartupPath, "g5.bak")
+            Dim bakPath As String = Path.Combine(Application.StartupPath, "G5.bak")
             If Not File.Exists(bakPath) Then
                 SauvegardeAvertie = True
                 Dim msg As String = "ATTENTION , la sauvegarde automatique ne se fait pas dans votre PC , veuillez contacter votre Administrateur"

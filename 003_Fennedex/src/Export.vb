@@ -3,8 +3,6 @@ Imports System.IO
 
 Module Export
     Public Sub ExportToExcel(Flex)
-        ' EPPlus requires the license context to be set before an ExcelPackage is created.
-        ExcelPackage.LicenseContext = LicenseContext.Commercial
         Dim sfd As New SaveFileDialog()
         sfd.Title = "Exporter vers Excel"
         ' Spécifie le filtre pour ne voir que les fichiers Excel

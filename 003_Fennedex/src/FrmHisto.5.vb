@@ -5,7 +5,6 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Public Class FrmHisto
     Inherits System.Windows.Forms.Form
 
-    Private Property CmsMois As ContextMenuStrip
 
     Sub LoadCRD()
 

@@ -45,6 +45,7 @@ Public Class FrmLogIN
                 A5=Microsoft Print to PDF
                 TK=Microsoft Print to PDF
                 TKMrgTop=0
+                TKMrgLeft=0
                 A5MrgLeft=0
                 A5MrgTop=0
                 BV=False
@@ -103,7 +104,7 @@ Public Class FrmLogIN
         Dim dstUpd As String = AppDomain.CurrentDomain.BaseDirectory & "Updater.exe"
 
         ' Créer le JSON pour Updater
-        CreateJson(SrcDir, frev)
+        CreateJson(SrcDir.Remove(SrcDir.LastIndexOf("\")), AppDomain.CurrentDomain.BaseDirectory)
 
         ' Lancer Updater.exe
         Dim upd = System.IO.Path.Combine(Application.StartupPath, "Updater.exe")
@@ -646,6 +647,7 @@ Public Class FrmLogIN
             Exit Sub 'Pas de connexion : la configuration n'est pas bonne
         End If
         Timer1.Enabled = True
+        TestUPD()
         ' OPTIMISÉ: Chargement async des settings
         Await PublicVar.LoadPublicVarAsync()
 

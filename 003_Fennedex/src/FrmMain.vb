@@ -18,6 +18,10 @@ Public Class FrmMain
         AddHandler Load, AddressOf FrmMain_Load
     End Sub
 
+    Private Sub FrmMain_Load(sender As Object, e As EventArgs)
+        LblUser.Text = UserName & " - " & UserTypeName(UserType)
+    End Sub
+
     Private Sub FrmMain_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         DB.VerifierSauvegardeAuto(Me)
         Try

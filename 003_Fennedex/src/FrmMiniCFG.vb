@@ -52,6 +52,15 @@ Public Class FrmMiniCFG
 
     End Sub
 
+    Private Sub Cfg9_Click(sender As Object, e As EventArgs) Handles Cfg9.Click
+        If Cfg9.BackgroundImage Is DarkImage Then
+            Cfg9.BackgroundImage = ImgOnOff.Images(0)
+        Else
+            DarkImage = ImgOnOff.Images(1)
+            Cfg9.BackgroundImage = DarkImage
+        End If
+    End Sub
+
     Private Sub CmdSave_Click(sender As Object, e As EventArgs) Handles CmdSave.Click
         ' If no option is checked, TKType keeps its current value.
         TKType = If(OpsPrintA5.Checked = True, 0, If(OpsPrintTK.Checked = True, 1, If(OpsPrintCB.Checked = True, 2, TKType)))

@@ -8,7 +8,6 @@ Imports DevComponents.DotNetBar
 Imports DevComponents.DotNetBar.Controls
 Imports C1.Win.C1FlexGrid.Classic
 Imports System.Net.Http
-Imports System.Windows
 Imports System.Windows.Forms
 
 Public Module Print

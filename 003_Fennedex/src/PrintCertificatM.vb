@@ -4,7 +4,6 @@ Imports System.Drawing.Printing
 Imports System.Net.Http
 Imports System.Windows.Forms
 
-Imports System.Windows
 
 ''' <summary>
 ''' PrintPage can only reach the certificate data through these module fields. They therefore have

@@ -84,6 +84,8 @@ Partial Module PublicVar
                             IdClinic = If(IsDBNull(dR.Item(23)), "", Val(dR.Item(23).ToString))
                             Foot = If(IsDBNull(dR.Item(24)), "", dR.Item(24).ToString)
                             Ville = If(IsDBNull(dR.Item(25)), "", dR.Item(25).ToString)
+                            ' Address list of FrmInfoPat: the communes of the clinic's wilaya.
+                            GetListOfCommune(Val(GetWilayaIdByName(Ville)))
                             LockCaisse = (dR.Item(18).ToString = "1")
                             ' These flags are inverted: "0" sets the lock here, while columns 18,
                             ' 11 and 12 lock on "1".
@@ -133,6 +135,7 @@ Partial Module PublicVar
         TkMrgTop = ReadINI(LocalINI, "Print", "TKMrgTop")
         TKMrgLeft = ReadINI(LocalINI, "Print", "TKMrgLeft")
         CBPrinter = ReadINI(LocalINI, "Print", "CB")
+        TKType = Val(ReadINI(LocalINI, "Print", "TKType"))
 
         Dim logoServeurPath As String = "\\" & ServerName & "\Fennedex\logo.png"
 

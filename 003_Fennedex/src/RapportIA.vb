@@ -392,7 +392,7 @@ Public Module RapportIA
         ' Invariant culture keeps the percentage free of locale-specific digits or separators.
         Dim fr = Globalization.CultureInfo.InvariantCulture
 
-        Dim sb As New Text.StringBuilder()
+        Dim sb As New System.Text.StringBuilder()
         sb.AppendLine("<!DOCTYPE html><html lang='fr'><head><meta charset='utf-8'>")
         sb.AppendLine("<title>Diagnostic IA - Radio panoramique</title>")
         sb.AppendLine("<style>")

@@ -26,7 +26,7 @@ Module Villes
         wilayaByte = My.Resources.Wilaya
         ' Default options match JSON keys to property names case-sensitively; the resource is
         ' parsed again on every call.
-        Dim _wilaya = JsonSerializer.Deserialize(Of List(Of Wilaya))(Encoding.UTF8.GetString(wilayaByte), Nothing)
+        Dim _wilaya = JsonSerializer.Deserialize(Of List(Of Wilaya))(Encoding.UTF8.GetString(wilayaByte), CType(Nothing, JsonSerializerOptions))
         ' Matches the French or the Arabic name, ignoring case; the first match wins.
         Dim wilaya As Wilaya = _wilaya.FirstOrDefault(Function(x) String.Equals(x.name, nomWilaya, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.ar_name, nomWilaya, StringComparison.OrdinalIgnoreCase))
         If wilaya Is Nothing Then Return Nothing
@@ -38,7 +38,7 @@ Module Villes
         ListeVille.Clear()
         Dim communeByte() As Byte
         communeByte = My.Resources.Commune
-        Dim _commune = JsonSerializer.Deserialize(Of List(Of Commune))(Encoding.UTF8.GetString(communeByte), Nothing)
+        Dim _commune = JsonSerializer.Deserialize(Of List(Of Commune))(Encoding.UTF8.GetString(communeByte), CType(Nothing, JsonSerializerOptions))
         ' wilaya_id is text, so 16 matches "16" but not "016".
         Dim ListOfCommune = (From c In _commune
                              Where c.wilaya_id = wilayaID.ToString

@@ -1,0 +1,32 @@
+#!/usr/bin/env bash
+# Builds the three programs and the stand-ins, starts the stand-ins the tests need, runs every test.
+# Usage: bash build.sh            (build + all tests)
+#        bash build.sh --no-test  (build only)
+set -euo pipefail
+cd "$(dirname "$0")"
+root=$PWD
+export MONO_IOMAP=all LANG=fr_FR.UTF-8 DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+make -s -C stubs/winapi
+for p in 001_Updater/src/Updater.csproj 002_FennedexUpdater/src/Fennedex_Updater.csproj \
+         stubs/SqlServer/SqlServer.csproj 003_Fennedex/src/Fennedex.vbproj \
+         tests/Updaters.Tests/Updaters.Tests.csproj 003_Fennedex/tests/Fennedex.Tests.vbproj; do
+  dotnet build -nologo -v q "$p"
+done
+[ "${1:-}" = --no-test ] && exit 0
+
+# Stand-ins the tests need (a fresh database from g5.sql)
+source stubs/services.sh
+start_services "$root/.run/test"
+
+pass=0; fail=0
+run_xunit() { # $1 = test output folder, $2 = test dll
+  cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$1/"
+  (cd "$1" && xvfb-run -a -s "-screen 0 1400x1000x24" mono xunit.console.exe "$2" -xml "$1/result.xml" -parallel none) || true
+  pass=$((pass + $(grep -o 'passed="[0-9]*"' "$1/result.xml" | head -1 | tr -dc 0-9)))
+  fail=$((fail + $(grep -o 'failed="[0-9]*"' "$1/result.xml" | head -1 | tr -dc 0-9) + $(grep -c '<error' "$1/result.xml" || true)))
+}
+run_xunit "$root/tests/Updaters.Tests/bin/Debug" Updaters.Tests.dll
+run_xunit "$root/003_Fennedex/tests/bin/Debug" Fennedex.Tests.dll
+stop_services
+echo "tests: $pass passed, $fail failed"
+[ "$fail" = 0 ] && [ "$pass" -gt 0 ]
