@@ -1,0 +1,136 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports Fennedex
+
+' Cash register (issue 9): FrmCaisse driven through its own handlers against the SQL stand-in's fresh G5 database.
+' Each test works on a day of its own, so the rows of other tests never show in its grid.
+Public Class CaisseTests
+    Const Cs As String = "Data Source=127.0.0.1,1433;Initial Catalog=G5;User ID=sa;Password=Fennedex-Local-1"
+    ReadOnly F As FrmCaisse
+
+    Sub New()
+        PublicVar.DataSRC = Cs : PublicVar.IdClinic = "" : PublicVar.UserName = "ADMIN" : PublicVar.UserType = 1
+        PublicVar.ServerName = "127.0.0.1" : PublicVar.TKPrinter = "" : PublicVar.A4Printer = ""
+        F = Global.Fennedex.My.MyProject.Forms.FrmCaisse
+        F.Show()
+        F.OpsTK.Checked = False
+        F.MenuV1.PerformClick()
+    End Sub
+
+    ' One act of patient P on day D, head of its own group; returns Soins.num.
+    Shared Function Act(d As Date, pat As String, med As String, cout As Integer, vers As Integer, Optional oldnum As Integer = 0, Optional agent As String = "AG") As Integer
+        Return Q("DECLARE @p INT = (SELECT MAX(code) FROM Patient WHERE patient=@pat);
+            IF @p IS NULL BEGIN INSERT INTO Patient (dateeng, patient) VALUES (@d, @pat); SET @p = SCOPE_IDENTITY(); END
+            INSERT INTO Soins (codep, dates, typess, trt, cout, vers, med, agent, oldnum, del) VALUES (@p, @d, 'Soin', 'Détartrage', @c, @v, @m, @a, @o, 0);
+            DECLARE @n INT = SCOPE_IDENTITY(); UPDATE Soins SET num0=@n WHERE num=@n; SELECT @n",
+            d.ToString("yyyy-MM-dd"), pat, cout, vers, med, agent, oldnum)
+    End Function
+
+    Shared Function Q(sql As String, ParamArray v() As Object) As Object
+        Using cn As New SqlConnection(Cs), cmd As New SqlCommand(sql, cn)
+            Dim names() = {"@d", "@pat", "@c", "@v", "@m", "@a", "@o"}
+            For i = 0 To v.Length - 1 : cmd.Parameters.AddWithValue(names(i), v(i)) : Next
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Sub Show(d As Date)
+        F.TxtCaisse1.Value = d
+        F.LoadCaisse()
+    End Sub
+
+    Function RowOf(num As Integer) As Integer
+        For r = 1 To F.FlexCaisse.Rows - 1
+            If F.FlexCaisse.TextMatrix(r, 0) = CStr(num) Then F.FlexCaisse.Row = r : F.FlexCaisse.Col = 1 : Return r
+        Next
+        Return -1
+    End Function
+
+    ' Answers the next modal boxes the program opens, in turn: InputBox text, or the default button of a MsgBox.
+    Shared Sub Answer(ParamArray texts() As String)
+        Dim i = 0, last As Form = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim box = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x IsNot last)
+                               If box Is Nothing Then Exit Sub
+                               last = box
+                               Dim tb = box.Controls.OfType(Of TextBox).FirstOrDefault()
+                               If tb IsNot Nothing Then tb.Text = texts(i)
+                               Dim ok = If(TryCast(box.AcceptButton, Button), box.Controls.OfType(Of Button).First())
+                               ok.PerformClick()
+                               i += 1 : If i = texts.Length Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact> Sub C1_TotalsByPaymentTypeAndMaskForAgents()
+        Dim d As New Date(2031, 1, 6)
+        Act(d, "C1 Patient", "DR A", 500, 100, 0) : Act(d, "C1 Patient", "DR A", 500, 200, 1) : Act(d, "C1 Patient", "DR B", 500, 300, 2)
+        Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C1 Patient", "DR B", 900, 900))
+        Show(d)
+        Assert.Equal(3, F.FlexCaisse.Rows - 1)
+        Assert.Equal("3", F.TxtCaisse5.Text)
+        Assert.Equal((600).ToString("N0"), F.TxtCaisse4.Text)
+        Assert.Equal("Espèce : 100" & vbTab & "     CIB : 200" & vbTab & "     Chèque : 300", F.LblInfosTTL.Tag)
+        Assert.True(F.FlexCaisse.ColHidden(0) AndAlso F.FlexCaisse.ColHidden(11) AndAlso F.FlexCaisse.ColHidden(14))
+        PublicVar.UserType = 3
+        F.LoadCaisse()
+        Assert.Equal("*** ***", F.TxtCaisse4.Text)
+    End Sub
+
+    <Fact> Sub C4_PaymentTypedInGridWritesVersAndAgent()
+        Dim d = Date.Today
+        Dim n = Act(d, "C4 Patient", "DR A", 800, 0, agent:="")
+        Show(d)
+        Dim r = RowOf(n)
+        F.FlexCaisse.Col = 6
+        F.FlexCaisse.TextMatrix(r, 6) = "450"
+        F.FlexCaisse.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+        GetType(FrmCaisse).GetMethod("FlexCaisse_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(F, {F.FlexCaisse, New C1.Win.C1FlexGrid.RowColEventArgs(r, 6)})
+        Assert.Equal(450, CInt(Q("SELECT vers FROM Soins WHERE num=@d", n)))
+        Assert.Equal("ADMIN", Q("SELECT agent FROM Soins WHERE num=@d", n))
+        Assert.Equal("450", F.FlexCaisse.TextMatrix(RowOf(n), 6))
+    End Sub
+
+    <Fact> Sub C9_RowMenuChangesAmountDatePaymentTypeAndDeletes()
+        Dim d As New Date(2031, 2, 3)
+        Dim n = Act(d, "C9 Patient", "DR A", 700, 100)
+        Show(d) : RowOf(n)
+        Answer("250") : F.MenuModVers.PerformClick()
+        Assert.Equal(250, CInt(Q("SELECT vers FROM Soins WHERE num=@d", n)))
+        RowOf(n) : F.PaiCIB.PerformClick()
+        Assert.Equal(1, CInt(Q("SELECT oldnum FROM Soins WHERE num=@d", n)))
+        Assert.Contains("CIB : 250", CStr(F.LblInfosTTL.Tag))
+        RowOf(n) : Answer(d.AddDays(1).ToShortDateString()) : F.MenuModeDate.PerformClick()
+        Assert.Equal(d.AddDays(1), CDate(Q("SELECT dates FROM Soins WHERE num=@d", n)))
+        Assert.Equal(-1, RowOf(n))
+        Show(d.AddDays(1)) : RowOf(n)
+        Answer("Yes") : F.MenuCaisseDel.PerformClick()
+        Assert.Equal(1, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
+        Assert.Equal(0, F.FlexCaisse.Rows - 1)
+    End Sub
+
+    <Fact> Sub C9_DeleteRefusedWhileFollowUpsExist()
+        Dim d As New Date(2031, 2, 10)
+        Dim n = Act(d, "C9b Patient", "DR A", 700, 100)
+        Q("UPDATE Soins SET num0=(SELECT num0 FROM Soins WHERE num=@d) WHERE num=@pat", n, Act(d, "C9b Patient", "DR A", 0, 50))
+        Show(d) : RowOf(n)
+        Answer("Yes", "OK") : F.MenuCaisseDel.PerformClick()
+        Assert.Equal(0, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
+    End Sub
+
+    <Fact> Sub C3_PivotTotalsPerDoctorEqualTheRows()
+        Dim d As New Date(2031, 3, 3)
+        Act(d, "C3 Patient", "DR A", 0, 100, agent:="AG1") : Act(d, "C3 Patient", "DR A", 0, 40, agent:="AG2")
+        Act(d, "C3 Patient", "DR B", 0, 70, agent:="AG1")
+        Show(d)
+        F.MenuV3.PerformClick()
+        Dim g = F.FlexCaisse
+        Dim totals = Enumerable.Range(1, g.Rows - 1).ToDictionary(Function(r) g.TextMatrix(r, 0), Function(r) Val(g.TextMatrix(r, g.Cols - 1)))
+        Assert.Equal(New Dictionary(Of String, Double) From {{"DR A", 140}, {"DR B", 70}}, totals)
+        F.MenuV2.PerformClick()
+        Assert.Equal(3, F.FlexCaisse.Rows - 1)
+    End Sub
+End Class
