@@ -17,8 +17,8 @@ done
 # Stand-ins the tests need (a fresh database from g5.sql)
 source stubs/services.sh
 rm -rf "$root/.run/test"
-start_services "$root/.run/test" 14330
-export FENNEDEX_SQL="Data Source=127.0.0.1,14330;Initial Catalog=G5;User ID=sa;Password=$SQL_PASSWORD"
+start_services "$root/.run/test" 14500
+export FENNEDEX_SQL="Data Source=127.0.0.1,14500;Initial Catalog=G5;User ID=sa;Password=$SQL_PASSWORD"
 export PATH=$root/stubs/bin:$PATH
 
 pass=0; fail=0
@@ -26,7 +26,7 @@ run_xunit() { # $1 = test output folder, $2 = test dll
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$1/"
   cp stubs/Config.ini "$1/"
   /usr/bin/python3 stubs/ai/make_model.py "$1/"
-  (cd "$1" && xvfb-run -a -s "-screen 0 1400x1000x24" mono xunit.console.exe "$2" -xml "$1/result.xml" -parallel none -noshadow) || true
+  (cd "$1" && timeout 1200 xvfb-run -a -s "-screen 0 1400x1000x24" mono xunit.console.exe "$2" -xml "$1/result.xml" -parallel none -noshadow) || true
   local a; a=$(grep -o '<assembly [^>]*' "$1/result.xml" 2>/dev/null) || { fail=$((fail + 1)); return; }
   n() { echo "$a" | grep -o " $1=\"[0-9]*\"" | tr -dc 0-9; }
   pass=$((pass + $(n passed))); fail=$((fail + $(n failed) + $(n errors)))

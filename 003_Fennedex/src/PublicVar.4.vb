@@ -496,7 +496,6 @@ Partial Module PublicVar
                 [cfg21], [cfg22], [cfg23], [cfg24], [cfg25],
                 [cfg26], [cfg27], [cfg28]
             ) VALUES (
-                1, 
                 'CABINET DENTAIRE', 
                 'DOCTEUR', 
                 '', 
