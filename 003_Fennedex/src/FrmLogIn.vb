@@ -647,6 +647,8 @@ Public Class FrmLogIN
             Exit Sub 'Pas de connexion : la configuration n'est pas bonne
         End If
         Timer1.Enabled = True
+        ' Le serveur DICOM démarre dès que la base répond (port et AE Title de DiComConfig).
+        Try : DicomServer.DicomServerManager.Demarrer() : Catch : End Try
         TestUPD()
         ' OPTIMISÉ: Chargement async des settings
         Await PublicVar.LoadPublicVarAsync()

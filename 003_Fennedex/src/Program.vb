@@ -7,5 +7,6 @@ Module Program
         If str <> "" Then PublicVar.DataSRC = str
         Application.EnableVisualStyles()
         Application.Run(FrmLogIN)
+        DicomServer.DicomServerManager.Arreter()
     End Sub
 End Module

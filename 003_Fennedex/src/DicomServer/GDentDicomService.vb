@@ -27,7 +27,11 @@ Namespace DicomServer
         ' =========================================================================
         ' 1. GESTION DES CONNEXIONS REÇUES
         ' =========================================================================
+        ' The calling AE is known only from the association, not from the data sets it brings.
+        Private _callingAE As String = ""
+
         Public Function OnReceiveAssociationRequestAsync(association As DicomAssociation) As Task Implements IDicomServiceProvider.OnReceiveAssociationRequestAsync
+            _callingAE = association.CallingAE
             LogToDb("CONNECT", association.CallingAE, "", "Connexion acceptée de l'appareil " & association.CallingAE, True)
 
             For Each pc As DicomPresentationContext In association.PresentationContexts
@@ -272,7 +276,7 @@ Namespace DicomServer
         Public Async Function OnCStoreRequestAsync(request As DicomCStoreRequest) As Task(Of DicomCStoreResponse) Implements IDicomCStoreProvider.OnCStoreRequestAsync
             Try
                 Dim dataset = request.Dataset
-                Dim callingAE As String = If(dataset.Contains(DicomTag.SourceApplicationEntityTitle), dataset.GetString(DicomTag.SourceApplicationEntityTitle), "")
+                Dim callingAE As String = _callingAE
                 Dim patientId As String = If(dataset.Contains(DicomTag.PatientID), dataset.GetString(DicomTag.PatientID).Trim(), "")
                 Dim patientName As String = If(dataset.Contains(DicomTag.PatientName), dataset.GetString(DicomTag.PatientName).Trim(), "")
                 Dim studyUID As String = If(dataset.Contains(DicomTag.StudyInstanceUID), dataset.GetString(DicomTag.StudyInstanceUID), DicomUID.Generate().UID)
@@ -298,8 +302,8 @@ Namespace DicomServer
                 Dim fichierPreview As String = ""
                 Try
                     fichierPreview = IO.Path.Combine(stockDir, IO.Path.GetFileNameWithoutExtension(fileName) & "_preview.jpg")
-                    Using previewBmp As Bitmap = New DicomImage(request.File.Dataset, 0).RenderImage(0).AsClonedBitmap()
-                        previewBmp.Save(fichierPreview, ImageFormat.Jpeg)
+                    Using previewBmp As Bitmap = New DicomImage(request.File.Dataset, 0).RenderImage(0).AsClonedBitmap(), fs As FileStream = File.Create(fichierPreview)
+                        previewBmp.Save(fs, ImageFormat.Jpeg)
                     End Using
                 Catch ex As Exception
                     fichierPreview = ""
