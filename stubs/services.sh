@@ -1,6 +1,7 @@
 # Starts the stand-ins that runs and tests need (sourced by build.sh and stubs/start.sh).
 #   start_services DIR PORT   SQL Server stand-in on 127.0.0.1:PORT with its database G5.db in DIR (made from g5.sql
-#                             when missing), the web stand-ins (stubs/web) and the AI server stand-in (stubs/ai)
+#                             when missing), the AI server stand-in (stubs/ai), the web stand-ins (stubs/web) and
+#                             the CUPS printer PDF (stubs/cups.sh)
 #   stop_services             stops what start_services started in this shell
 SQL_PASSWORD=Fennedex-Local-1
 _root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
@@ -21,5 +22,6 @@ start_services() {
     for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/5001) 2>/dev/null && break; sleep 0.2; done
   fi
   bash "$_root/stubs/web/start.sh" >"$dir/web.log" 2>&1
+  sh "$_root/stubs/cups.sh" >"$dir/cups.log" 2>&1
 }
 stop_services() { [ ${#_pids[@]} = 0 ] || kill "${_pids[@]}" 2>/dev/null || true; _pids=(); }
