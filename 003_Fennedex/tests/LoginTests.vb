@@ -21,6 +21,7 @@ Public Class LoginTests
     Sub F8_ChangePassword()
         TestDb.Init()
         TestDb.CloseBoxes()
+        TestDb.Q("DELETE FROM Profils WHERE nom = 'PWDUSER'")
         TestDb.Q("INSERT INTO Profils (nom, type, mdp, active) VALUES ('PWDUSER', 2, 'old', 1)")
         Dim f = Fennedex.My.MyProject.Forms.FrmLogIN
         Dim c0 = TestDb.Part(f, "TxtC0"), c2 = TestDb.Part(f, "TxtC2")
@@ -33,5 +34,43 @@ Public Class LoginTests
         TestDb.CallPrivate(f, "CmdSavePWD_Click", f, EventArgs.Empty)
         Assert.Equal({"Mot de passe actuel invalide !", "Les mots de passe ne correspondent pas !", "Mot de passe modifié avec succè."}, TestDb.Boxes)
         Assert.True(CBool(TestDb.CallPrivate(f, "ExistLog", "PWDUSER", "new")))
+    End Sub
+
+    <Fact>
+    Sub F2_UpdateWritesUpdaterJsonWithFolders()
+        Fennedex.PublicVar.ServerName = "Server"
+        IO.Directory.CreateDirectory("/Server/Fennedex/Update")
+        Try
+            Fennedex.My.MyProject.Forms.FrmLogIN.UpdProf()
+        Catch ex As ComponentModel.Win32Exception ' no opener for Updater.bat here
+        End Try
+        Dim j = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(IO.Path.Combine(Windows.Forms.Application.StartupPath, "Updater.json")))
+        Assert.True(IO.Directory.Exists(j("SrcFile").ToString()))
+        Assert.Equal(AppDomain.CurrentDomain.BaseDirectory, j("DstFile").ToString())
+    End Sub
+
+    <Fact>
+    Sub M1_DashboardCountsTodayForTheUser()
+        TestDb.Q("INSERT INTO Soins (codep, dates, typess, vers, med) VALUES (9001, @p0, '0', 500, 'DR M1'), (9001, @p0, '0', 300, 'DR OTHER')", Today)
+        Fennedex.PublicVar.UserName = "DR M1" : Fennedex.PublicVar.UserType = 1
+        Dim f = Fennedex.My.MyProject.Forms.FrmMain
+        TestDb.CallPrivate(f, "LoadInfos")
+        Assert.Equal("1", f.LblInfo2.Text)
+        Assert.Equal("500", f.LblInfo3.Text)
+        Assert.EndsWith(TestDb.Q("SELECT COUNT(*) FROM Soins WHERE dates = @p0", Today).ToString() & " total", f.LblInfo22.Text)
+    End Sub
+
+    <Fact>
+    Sub S1_PrinterSettingsSurviveAReload()
+        TestDb.Init()
+        Fennedex.PublicVar.con = New Data.SqlClient.SqlConnection(Fennedex.PublicVar.DataSRC)
+        Dim f As New Fennedex.FrmMiniCFG
+        f.TxtA4Printer.Text = "PDF" : TestDb.Part(f, "TxtTKMrgLeft").Text = "7" : f.OpsPrintTK.Checked = True
+        TestDb.CallPrivate(f, "CmdSave_Click", f, EventArgs.Empty)
+        Fennedex.PublicVar.TKType = 0 : Fennedex.PublicVar.A4Printer = ""
+        Fennedex.PublicVar.LoadPublicVarAsync().Wait()
+        Assert.Equal(1, CInt(Fennedex.PublicVar.TKType))
+        Assert.Equal("PDF", Fennedex.PublicVar.A4Printer)
+        Assert.Equal("7", Fennedex.PublicVar.TKMrgLeft.ToString())
     End Sub
 End Class
