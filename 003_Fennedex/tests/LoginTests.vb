@@ -51,8 +51,9 @@ Public Class LoginTests
 
     <Fact>
     Sub M1_DashboardCountsTodayForTheUser()
-        TestDb.Q("INSERT INTO Soins (codep, dates, typess, vers, med) VALUES (9001, @p0, '0', 500, 'DR M1'), (9001, @p0, '0', 300, 'DR OTHER')", Today)
-        Fennedex.PublicVar.UserName = "DR M1" : Fennedex.PublicVar.UserType = 1
+        Dim med = "DR " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        TestDb.Q("INSERT INTO Soins (codep, dates, typess, vers, med) VALUES (9001, @p0, '0', 500, @p1), (9001, @p0, '0', 300, 'DR OTHER')", Today, med)
+        Fennedex.PublicVar.UserName = med : Fennedex.PublicVar.UserType = 1
         Dim f = Fennedex.My.MyProject.Forms.FrmMain
         TestDb.CallPrivate(f, "LoadInfos")
         Assert.Equal("1", f.LblInfo2.Text)
@@ -72,5 +73,21 @@ Public Class LoginTests
         Assert.Equal(1, CInt(Fennedex.PublicVar.TKType))
         Assert.Equal("PDF", Fennedex.PublicVar.A4Printer)
         Assert.Equal("7", Fennedex.PublicVar.TKMrgLeft.ToString())
+    End Sub
+
+    <Fact>
+    Sub S2_DarkSwitchTurnsTheFormsDark()
+        TestDb.Init()
+        Fennedex.PublicVar.con = New Data.SqlClient.SqlConnection(Fennedex.PublicVar.DataSRC)
+        Fennedex.INI.WriteINI(Fennedex.PublicVar.LocalINI, "Dark", "Active", "False")
+        Dim f As New Fennedex.FrmMiniCFG
+        TestDb.CallPrivate(f, "LoadCFG")
+        TestDb.CallPrivate(f, "Cfg9_Click", f, EventArgs.Empty)
+        TestDb.CallPrivate(f, "CmdSave_Click", f, EventArgs.Empty)
+        Dim g As New Windows.Forms.Form
+        g.Controls.Add(New Windows.Forms.TextBox)
+        Fennedex.DarkTheme.ApplyDarkTheme(g)
+        Fennedex.INI.WriteINI(Fennedex.PublicVar.LocalINI, "Dark", "Active", "False")
+        Assert.Equal(Fennedex.DarkTheme.TxtBoxClr, g.Controls(0).BackColor)
     End Sub
 End Class
