@@ -5,6 +5,24 @@ Partial Public Class FrmCaisse
 
 #Region "Grille de caisse - OwnerDrawCell modes"
 
+    ' Data rows only: the header row stays drawn by the grid.
+    Private Sub FlexCaisse_OwnerDrawCell(sender As Object, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs) Handles FlexCaisse.OwnerDrawCell
+        If e.Row < 1 OrElse e.Col < 0 Then Exit Sub
+        Dim isSelected As Boolean = (e.Row = FlexCaisse.Row)
+        Dim bg As Color = If(isSelected, FlexCaisse.BackColorSel, If(e.Row Mod 2 = 0, FlexCaisse.BackColorAlternate, FlexCaisse.BackColor))
+        Using b As New SolidBrush(bg)
+            e.Graphics.FillRectangle(b, e.Bounds)
+        End Using
+        If MenuV1.Checked Then
+            DrawCellModeV1(e.Graphics, e, isSelected)
+        ElseIf MenuV2.Checked Then
+            DrawCellModeV2(e.Graphics, e, isSelected)
+        Else
+            DrawCellModeV3(e.Graphics, e, isSelected)
+        End If
+        e.Handled = True
+    End Sub
+
     ' Draw a single cell based on current mode
     Private Sub DrawCellModeV1(g As Graphics, e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs, isSelected As Boolean)
         Dim s As String = Me.FlexCaisse.TextMatrix(e.Row, e.Col)
@@ -103,8 +121,9 @@ Partial Public Class FrmCaisse
                 ' Columns 13 and 14 are read only when the grid has that many columns. With fewer,
                 ' the line counts as paid and has no payment badge.
                 If Me.FlexCaisse.Cols > 13 Then
-                    ' Any non-blank text in column 13 marks the line unpaid, whatever it says.
-                    isNonPaye = (Me.FlexCaisse.TextMatrix(e.Row, 13).Trim() <> "")
+                    ' Column 13 holds Soins.modif; a line with no agent (column 10) is not cashed,
+                    ' as CaisseInfos counts it.
+                    isNonPaye = (Me.FlexCaisse.TextMatrix(e.Row, 10).Trim() = "")
                 End If
                 ' Lecture de la source de paiement depuis la colonne 14 (Paye)
                 Dim payeCode As Integer = 0

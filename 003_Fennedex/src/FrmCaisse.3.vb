@@ -95,6 +95,48 @@ Partial Public Class FrmCaisse
         End If
     End Sub
 
+    Private Sub FlexCaisseRef()
+        With FlexCaisse
+            .TopRow = 0
+            TxtCaisse5.Text = .Rows - 1
+            If .Cols = 0 Then Exit Sub
+            ' Amounts get no ColFormat: the DrawCellMode handlers format them, and Val (there, in
+            ' CaisseInfos and in the row menu) must read the plain text.
+            For i As Integer = 0 To .Cols - 1
+                .FixedAlignment(i) = 4
+            Next
+            If MenuV1.Checked Then
+                ' Column indices follow LoadCaisse's SELECT: num(0), patient, trt, step, med, total,
+                ' vers, Reste, Totelrest, heure, agent, then codep(11), num0, modif, oldnum(14).
+                .ColHidden(0) = True
+                For i As Integer = 11 To 14
+                    .ColHidden(i) = True
+                Next
+                .TextMatrix(0, 1) = "Patient" : .ColWidth(1) = Me.Width * 0.17
+                .TextMatrix(0, 2) = "Soin" : .ColWidth(2) = Me.Width * 0.17
+                .TextMatrix(0, 3) = "Étape" : .ColWidth(3) = Me.Width * 0.1
+                .TextMatrix(0, 4) = "Médecin" : .ColWidth(4) = Me.Width * 0.1
+                .TextMatrix(0, 5) = "Coût total" : .ColWidth(5) = Me.Width * 0.07 : .ColAlignment(5) = 7
+                .TextMatrix(0, 6) = "Versement" : .ColWidth(6) = Me.Width * 0.08 : .ColAlignment(6) = 7
+                .TextMatrix(0, 7) = "Reste" : .ColWidth(7) = Me.Width * 0.07 : .ColAlignment(7) = 7
+                .TextMatrix(0, 8) = "Reste global" : .ColWidth(8) = Me.Width * 0.07 : .ColAlignment(8) = 7
+                .TextMatrix(0, 9) = "Heure" : .ColWidth(9) = Me.Width * 0.05
+                .TextMatrix(0, 10) = "Agent" : .ColWidth(10) = Me.Width * 0.07
+            ElseIf MenuV2.Checked Then
+                .TextMatrix(0, 0) = "Agent" : .ColWidth(0) = Me.Width * 0.2
+                .TextMatrix(0, 1) = "Médecin" : .ColWidth(1) = Me.Width * 0.2
+                .TextMatrix(0, 2) = "Total versé" : .ColWidth(2) = Me.Width * 0.15 : .ColAlignment(2) = 7
+                .TextMatrix(0, 3) = "Date" : .ColWidth(3) = Me.Width * 0.12
+            Else
+                ' Pivot: Med, one column per agent, Total last.
+                .TextMatrix(0, 0) = "Médecin" : .ColWidth(0) = Me.Width * 0.2
+                For i As Integer = 1 To .Cols - 1
+                    .ColWidth(i) = Me.Width * 0.1 : .ColAlignment(i) = 7
+                Next
+            End If
+        End With
+    End Sub
+
     Private Sub FrmCaisse_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Icon = FrmMain.Icon
         KeyPreview = True
@@ -396,18 +438,18 @@ Partial Public Class FrmCaisse
         End If
     End Sub
 
-    Private Sub PaiEspc_Click(sender As Object, e As EventArgs)
+    Private Sub PaiEspc_Click(sender As Object, e As EventArgs) Handles PaiEspc.Click
         'Tag = 0 --> Espèce
         TypeVers(0, FlexCaisse.TextMatrix(FlexCaisse.Row, 0))
         Call FlexCaisseRef()
     End Sub
 
-    Private Sub PaiCIB_Click(sender As Object, e As EventArgs)
+    Private Sub PaiCIB_Click(sender As Object, e As EventArgs) Handles PaiCIB.Click
         'Tag = 1 --> CIB
         TypeVers(1, FlexCaisse.TextMatrix(FlexCaisse.Row, 0))
         Call FlexCaisseRef()
     End Sub
-    Private Sub ChéqueToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ChéqueToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChéqueToolStripMenuItem.Click
         'tag = 2 --> Chèque
         TypeVers(2, FlexCaisse.TextMatrix(FlexCaisse.Row, 0))
         Call FlexCaisseRef()
@@ -434,7 +476,7 @@ Partial Public Class FrmCaisse
         LoadCaisse()
     End Sub
 
-    Private Sub BonDeVersementToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BonDeVersementToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BonDeVersementToolStripMenuItem.Click
         BonVersCmd()
     End Sub
 End Class

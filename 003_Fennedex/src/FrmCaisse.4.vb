@@ -10,7 +10,7 @@ Partial Public Class FrmCaisse
 
     ' ===== VARIABLES POUR IMPRESSION =====
 
-    Private Sub MenujournalD_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenujournalD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenujournalD.Click
 
         ' ===== VERIFICATION IMPRIMANTE =====
         If Not IsPrinterInstalled(PublicVar.A4Printer) Then

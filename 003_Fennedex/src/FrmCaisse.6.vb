@@ -30,7 +30,7 @@ Partial Public Class FrmCaisse
     ''' Prints the journal for the picked day and the agent in TxtCaisse3. Rows are grouped by day,
     ''' doctor, type and treatment, with the count of treatments and the sum of live payments.
     ''' </summary>
-    Private Sub MenujournalR_Click(sender As Object, e As EventArgs)
+    Private Sub MenujournalR_Click(sender As Object, e As EventArgs) Handles MenujournalR.Click
         ' --- Sélection des filtres actifs ---
         Dim selectedDate As Date = TxtCaisse1.Value.ToString(PublicVar.FDT)
 
@@ -79,7 +79,7 @@ Partial Public Class FrmCaisse
     ''' Only user types 1, 3 and 12 may cancel. A cancel sets the amount to 0 and keeps the row, and
     ''' the visible cells are then appended to the shared CancelCst.txt.
     ''' </summary>
-    Private Sub MenuCaisseCancelVers_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuCaisseCancelVers_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuCaisseCancelVers.Click
         If PublicVar.UserType = 1 Or PublicVar.UserType = 3 Or PublicVar.UserType = 12 Then
             If (MsgBox("Voulez vous annuler ce paiement ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No) Then Exit Sub
 
@@ -222,7 +222,7 @@ Partial Public Class FrmCaisse
     ''' Only user type 1 passes this test. Deletion is soft (del=1) and is refused while live
     ''' follow-up rows point at this one.
     ''' </summary>
-    Private Sub MenuCaisseDel_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuCaisseDel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuCaisseDel.Click
         If Not (PublicVar.UserType <> 1) Then
             Dim Rep As MsgBoxResult = MsgBox("Voulez vous supprimer cet enregistrement ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
             Dim SoinNum As String = FlexCaisse.TextMatrix(FlexCaisse.Row, 0)
@@ -279,7 +279,7 @@ Partial Public Class FrmCaisse
     ''' <summary>
     ''' Exactly one view stays checked. The button colours are updated before the grid reloads.
     ''' </summary>
-    Private Sub MenuV1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuV1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuV1.Click
         MenuV1.Checked = True
         MenuV2.Checked = False
         MenuV3.Checked = False
@@ -287,7 +287,7 @@ Partial Public Class FrmCaisse
         LoadCaisse()
     End Sub
 
-    Private Sub MenuV2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuV2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuV2.Click
         MenuV1.Checked = False
         MenuV2.Checked = True
         MenuV3.Checked = False
@@ -295,7 +295,7 @@ Partial Public Class FrmCaisse
         LoadCaisse()
     End Sub
 
-    Private Sub MenuV3_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuV3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuV3.Click
         MenuV1.Checked = False
         MenuV2.Checked = False
         MenuV3.Checked = True
@@ -412,7 +412,8 @@ Partial Public Class FrmCaisse
         Me.Close()
     End Sub
 
-    Private Sub MenujournalSend_Click(sender As Object, e As EventArgs)
+    Private Sub MenujournalSend_Click(sender As Object, e As EventArgs) Handles MenujournalSend.Click
+        SendCaisseToMed(Trim(TxtCaisse2.Text), Nothing)
     End Sub
 
     Private Sub SendCaisseToMed(med, file)

@@ -45,25 +45,25 @@ Partial Public Class FrmCaisse
         End Try
     End Function
 
-    Private Sub MenuCfgDATA_Click(sender As Object, e As EventArgs)
+    Private Sub MenuCfgDATA_Click(sender As Object, e As EventArgs) Handles MenuCfgDATA.Click
         SendData()
     End Sub
 
-    Private Sub ConfigurationToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ConfigurationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConfigurationToolStripMenuItem.Click
         FrmMiniCFG.ShowDialog()
     End Sub
 
-    Private Sub MenuCFGPrinters_Click(sender As Object, e As EventArgs)
+    Private Sub MenuCFGPrinters_Click(sender As Object, e As EventArgs) Handles MenuCFGPrinters.Click
         FrmMiniCFG.ShowDialog()
     End Sub
-    Private Sub OpsTK_Click(sender As Object, e As EventArgs)
+    Private Sub OpsTK_Click(sender As Object, e As EventArgs) Handles OpsTK.Click
         ' This toggles the item, because the right side compares the current state with False. The
         ' new state is then saved to the INI file under Print/BV.
         OpsTK.Checked = OpsTK.Checked = False
         WriteINI(LocalINI, "Print", "BV", OpsTK.Checked)
     End Sub
 
-    Private Sub CopierToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CopierToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopierToolStripMenuItem.Click
         ' This copies the text of the current cell, whichever column is selected.
         Clipboard.SetText(FlexCaisse.TextMatrix(FlexCaisse.Row, FlexCaisse.Col))
     End Sub
@@ -432,7 +432,7 @@ Partial Public Class FrmCaisse
             ' to match what is shown.
             TxtCaisse2.Text = ""
             TxtCaisse3.Text = ""
-            SSQL = "SELECT        agent, med, sum(vers), dates FROM  Soins AS agent
+            SSQL = "SELECT        agent, med, sum(vers), dates FROM  Soins AS agent WHERE del=0
                     GROUP BY agent, med,  dates
                     HAVING  (dates = CONVERT(DATETIME, '" & DCaisse.ToString(FDT) & "', 102))
                     order by agent"

@@ -35,6 +35,12 @@ Public Class CaisseTests
         End Using
     End Function
 
+    ' A day of the test's own, emptied first (the test database outlives a run).
+    Shared Function Day(m As Integer, dd As Integer) As Date
+        Q("DELETE FROM Soins WHERE dates=@d", New Date(2031, m, dd).ToString("yyyy-MM-dd"))
+        Return New Date(2031, m, dd)
+    End Function
+
     Sub Show(d As Date)
         F.TxtCaisse1.Value = d
         F.LoadCaisse()
@@ -42,7 +48,7 @@ Public Class CaisseTests
 
     Function RowOf(num As Integer) As Integer
         For r = 1 To F.FlexCaisse.Rows - 1
-            If F.FlexCaisse.TextMatrix(r, 0) = CStr(num) Then F.FlexCaisse.Row = r : F.FlexCaisse.Col = 1 : Return r
+            If F.FlexCaisse.TextMatrix(r, 0) = CStr(num) Then F.FlexCaisse.Col = 1 : F.FlexCaisse.Row = r : Return r
         Next
         Return -1
     End Function
@@ -65,7 +71,7 @@ Public Class CaisseTests
     End Sub
 
     <Fact> Sub C1_TotalsByPaymentTypeAndMaskForAgents()
-        Dim d As New Date(2031, 1, 6)
+        Dim d = Day(1, 6)
         Act(d, "C1 Patient", "DR A", 500, 100, 0) : Act(d, "C1 Patient", "DR A", 500, 200, 1) : Act(d, "C1 Patient", "DR B", 500, 300, 2)
         Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C1 Patient", "DR B", 900, 900))
         Show(d)
@@ -95,7 +101,7 @@ Public Class CaisseTests
     End Sub
 
     <Fact> Sub C9_RowMenuChangesAmountDatePaymentTypeAndDeletes()
-        Dim d As New Date(2031, 2, 3)
+        Dim d = Day(2, 3) : Day(2, 4)
         Dim n = Act(d, "C9 Patient", "DR A", 700, 100)
         Show(d) : RowOf(n)
         Answer("250") : F.MenuModVers.PerformClick()
@@ -113,7 +119,7 @@ Public Class CaisseTests
     End Sub
 
     <Fact> Sub C9_DeleteRefusedWhileFollowUpsExist()
-        Dim d As New Date(2031, 2, 10)
+        Dim d = Day(2, 10)
         Dim n = Act(d, "C9b Patient", "DR A", 700, 100)
         Q("UPDATE Soins SET num0=(SELECT num0 FROM Soins WHERE num=@d) WHERE num=@pat", n, Act(d, "C9b Patient", "DR A", 0, 50))
         Show(d) : RowOf(n)
@@ -122,9 +128,10 @@ Public Class CaisseTests
     End Sub
 
     <Fact> Sub C3_PivotTotalsPerDoctorEqualTheRows()
-        Dim d As New Date(2031, 3, 3)
+        Dim d = Day(3, 3)
         Act(d, "C3 Patient", "DR A", 0, 100, agent:="AG1") : Act(d, "C3 Patient", "DR A", 0, 40, agent:="AG2")
         Act(d, "C3 Patient", "DR B", 0, 70, agent:="AG1")
+        Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C3 Patient", "DR C", 0, 999, agent:="AG3"))
         Show(d)
         F.MenuV3.PerformClick()
         Dim g = F.FlexCaisse
