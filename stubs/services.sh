@@ -23,5 +23,10 @@ start_services() {
   fi
   bash "$_root/stubs/web/start.sh" >"$dir/web.log" 2>&1
   sh "$_root/stubs/cups.sh" >"$dir/cups.log" 2>&1
+  # the server share \\127.0.0.1\Fennedex (stubs/Config.ini ServerName) and the folders the code writes into
+  mkdir -p /127.0.0.1/Fennedex/saves /127.0.0.1/Fennedex/deleted /127.0.0.1/Fennedex/Documents
+  [ -e /127.0.0.1/fennedex ] || ln -s Fennedex /127.0.0.1/fennedex
+  # the WhatsApp desktop program (a host program): a process of that name for the code's "is it started" check
+  if ! pgrep -x WhatsApp >/dev/null; then cp /bin/sleep "$dir/WhatsApp"; "$dir/WhatsApp" infinity & _pids+=($!); fi
 }
 stop_services() { [ ${#_pids[@]} = 0 ] || kill "${_pids[@]}" 2>/dev/null || true; _pids=(); }
