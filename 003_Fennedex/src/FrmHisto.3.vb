@@ -42,7 +42,7 @@ Partial Public Class FrmHisto
             THEN Patient.patient + ' - ' + Patient.Groupe
             ELSE Patient.patient
         END AS patient,
-        (SELECT TOP 1 trt + '  ' + dent FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
+        (SELECT TOP 1 ISNULL(trt, '') + '  ' + ISNULL(dent, '') FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
         Soins.med,
         ISNULL(CVR.Total,0) AS Total,
         Soins.vers,
@@ -64,7 +64,7 @@ Partial Public Class FrmHisto
         ' rows are included too.
         If MenuF6.Checked = False Then StrSql &= " AND Soins.vers > 0 "
         If Rs <> "" Then
-            StrSql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RS) "
+            StrSql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RSExact) "
         End If
 
         StrSql &= " ORDER BY Soins.dates "
@@ -84,6 +84,7 @@ Partial Public Class FrmHisto
                     If Rs <> "" Then
                         ' Wrapping the text in % makes the name match a substring match.
                         cmd.Parameters.AddWithValue("@RS", "%" & Rs & "%")
+                        cmd.Parameters.AddWithValue("@RSExact", Rs)
                     End If
 
                     Using adapt As New SqlClient.SqlDataAdapter(cmd)
@@ -212,8 +213,7 @@ Partial Public Class FrmHisto
         If CBool(params("MenuF6Checked")) = False Then sql &= " AND Soins.vers > 0 "
 
         If params("RS").ToString() <> "" Then
-            MsgBox(params("RS").ToString())
-            sql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RS) "
+            sql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RSExact) "
         End If
 
         Dim offset As Integer = CInt(params("PageIndex")) * CInt(params("PageSize"))
@@ -226,7 +226,8 @@ Partial Public Class FrmHisto
                 cmd.Parameters.AddWithValue("@Offset", offset)
                 cmd.Parameters.AddWithValue("@PageSize", CInt(params("PageSize")))
                 If params("Med").ToString().Trim() <> "" Then cmd.Parameters.AddWithValue("@med", params("Med").ToString().Trim())
-                If params("RS").ToString() <> "" Then cmd.Parameters.AddWithValue("@RS", "%" & params("RS").ToString())
+                If params("RS").ToString() <> "" Then cmd.Parameters.AddWithValue("@RS", "%" & params("RS").ToString() & "%")
+                If params("RS").ToString() <> "" Then cmd.Parameters.AddWithValue("@RSExact", params("RS").ToString())
                 Using adapt As New SqlClient.SqlDataAdapter(cmd)
                     adapt.Fill(result)
                 End Using
@@ -495,7 +496,7 @@ Partial Public Class FrmHisto
         End If
     End Sub
 
-    Private Sub TxtHist5_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TxtHist5_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtHist5.KeyDown
         If e.KeyCode = Keys.Enter Then
             LoadLists()
         End If

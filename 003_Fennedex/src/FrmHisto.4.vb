@@ -39,7 +39,7 @@ Partial Public Class FrmHisto
                             THEN Patient.patient + ' - ' + Patient.Groupe
                             ELSE Patient.patient
                         END AS patient,
-                        (SELECT TOP 1 trt + '  ' + dent FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
+                        (SELECT TOP 1 ISNULL(trt, '') + '  ' + ISNULL(dent, '') FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
                         Soins.med,
                         ISNULL(CVR.Total,0) AS Total,
                         Soins.vers,
@@ -62,7 +62,7 @@ Partial Public Class FrmHisto
             ' The @RS value is added below under the same condition and wrapped in %, so the
             ' patient name matches anywhere in the text.
             If RS <> "" Then
-                ssql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RS) "
+                ssql &= " AND (Patient.patient LIKE @RS OR Patient.groupe = @RSExact) "
             End If
 
             ssql &= " ORDER BY Soins.dates "
@@ -90,7 +90,8 @@ Partial Public Class FrmHisto
             Dim periode As String = InfosC2.Text
             Dim cheminHTML As String = HtmlExportModule.ExportEnHTML_FromDataTable(dt, titre, "", periode)
             ' With UseShellExecute the report opens in the program associated with its file type.
-            Process.Start(New ProcessStartInfo(cheminHTML) With {.UseShellExecute = True})
+            ' Mono on Linux hands no file to the desktop opener that way, so xdg-open is called there.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & cheminHTML & """") Else Process.Start(New ProcessStartInfo(cheminHTML) With {.UseShellExecute = True})
         Catch ex As Exception
             MessageBox.Show("Erreur Export HTML : " & ex.Message, "Export", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -475,8 +476,9 @@ Partial Public Class FrmHisto
                 Using cmd As New SqlClient.SqlCommand(SSQL, cn)
                     cmd.Parameters.AddWithValue("@nprt", Nprt)
                     cmd.Parameters.AddWithValue("@stat", .TextMatrix(.Row, 14))
-                    ' Val reads the leading number of the cell text, and blank text gives 0.
-                    cmd.Parameters.AddWithValue("@tarif", Val(.TextMatrix(.Row, 12)))
+                    ' Val reads the leading number of the cell text, and blank text gives 0. The text carries
+                    ' the "#,##" group separators (Val("12 000") is 12), so they are dropped first.
+                    cmd.Parameters.AddWithValue("@tarif", Val(Replace(.TextMatrix(.Row, 12), Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator, "")))
                     cmd.ExecuteNonQuery()
                 End Using
             End Using

@@ -202,7 +202,7 @@ Partial Public Class FrmHisto
 
         With FlexHisto
             If .Row < 1 Then Exit Sub
-            If .Col = 2 Then
+            If .Col = 3 Then
                 ' In FlexHisto the patient code is read from column 10.
                 FrmPat.NPAT = CInt(.TextMatrix(.Row, 10))
                 FrmRDV.Close()
@@ -391,7 +391,7 @@ Partial Public Class FrmHisto
                         "Succès", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             ' Ouvrir le fichier automatiquement
-            Process.Start(saveDlg.FileName)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & saveDlg.FileName & """") Else Process.Start(saveDlg.FileName)
 
         Catch ex As Exception
             MessageBox.Show("Erreur export Excel : " & ex.Message, "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
