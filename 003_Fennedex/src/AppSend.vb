@@ -56,7 +56,8 @@ Module AppSend
             Else
                 ' TEXTE SEUL
                 Dim encodedMsg As String = Uri.EscapeDataString(msg)
-                Process.Start($"https://web.whatsapp.com/send?phone={cleanNumber}&text={encodedMsg}")
+                ' Mono on Linux hands no URL to the desktop opener that way, so xdg-open is called there.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", $"""https://web.whatsapp.com/send?phone={cleanNumber}&text={encodedMsg}""") Else Process.Start($"https://web.whatsapp.com/send?phone={cleanNumber}&text={encodedMsg}")
             End If
 
         Catch ex As Exception

@@ -450,7 +450,8 @@ Public Module RapportIA
         System.IO.File.WriteAllText(fichierTemp, html, New System.Text.UTF8Encoding(False))
         ' UseShellExecute is needed to open an .html file with the default browser rather than run
         ' it.
-        Process.Start(New ProcessStartInfo(fichierTemp) With {.UseShellExecute = True})
+        ' Mono on Linux hands no file to the desktop opener that way, so xdg-open is called there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & fichierTemp & """") Else Process.Start(New ProcessStartInfo(fichierTemp) With {.UseShellExecute = True})
     End Sub
 
 End Module

@@ -5,7 +5,7 @@ Imports Fennedex
 ' Cash register (issue 9): FrmCaisse driven through its own handlers against the SQL stand-in's fresh G5 database.
 ' Each test works on a day of its own, so the rows of other tests never show in its grid.
 Public Class CaisseTests
-    Const Cs As String = "Data Source=127.0.0.1,1433;Initial Catalog=G5;User ID=sa;Password=Fennedex-Local-1"
+    Shared ReadOnly Cs As String = Environment.GetEnvironmentVariable("FENNEDEX_SQL")
     ReadOnly F As FrmCaisse
 
     Sub New()
@@ -139,5 +139,18 @@ Public Class CaisseTests
         Assert.Equal(New Dictionary(Of String, Double) From {{"DR A", 140}, {"DR B", 70}}, totals)
         F.MenuV2.PerformClick()
         Assert.Equal(3, F.FlexCaisse.Rows - 1)
+    End Sub
+
+    <Fact> Sub C8_SendToDoctorOpensWhatsAppWithHisNumber()
+        Q("UPDATE Profils SET telpro=@d WHERE nom='ADMIN'", "0555123456")
+        Dim log = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)
+        F.TxtCaisse2.Text = "ADMIN"
+        TestDb.CallPrivate(F, "MenujournalSend_Click", F, EventArgs.Empty)
+        For i = 1 To 50
+            If IO.File.ReadAllText(log) <> "" Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.StartsWith("https://web.whatsapp.com/send?phone=+213555123456&text=Historique", IO.File.ReadAllText(log))
     End Sub
 End Class
