@@ -145,6 +145,10 @@ Public Class CaisseTests
         Q("UPDATE Profils SET telpro=@d WHERE nom='ADMIN'", "0555123456")
         Dim log = IO.Path.GetTempFileName()
         Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)
+        Dim d = Day(5, 5)
+        Act(d, "C8 PAT", "ADMIN", 1000, 500)
+        F.TxtCaisse1.Value = d
+        TestDb.CallPrivate(F, "LoadLists")
         F.TxtCaisse2.Text = "ADMIN"
         TestDb.CallPrivate(F, "MenujournalSend_Click", F, EventArgs.Empty)
         For i = 1 To 50
