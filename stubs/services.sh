@@ -23,6 +23,7 @@ start_services() {
   fi
   bash "$_root/stubs/web/start.sh" >"$dir/web.log" 2>&1
   sh "$_root/stubs/cups.sh" >"$dir/cups.log" 2>&1
+  mkdir -p "$HOME/Desktop"  # the user's desktop folder, where the code writes its reports and exports
   # the server share \\127.0.0.1\Fennedex (stubs/Config.ini ServerName) and the folders the code writes into
   mkdir -p /127.0.0.1/Fennedex/saves /127.0.0.1/Fennedex/deleted /127.0.0.1/Fennedex/Documents
   [ -e /127.0.0.1/fennedex ] || ln -s Fennedex /127.0.0.1/fennedex
