@@ -1,6 +1,7 @@
 # Stand-in for the rdv-sync.example web services (not the service's own code): only the two calls Fennedex makes.
 #   GET  /rdvapi/check?id_clinic=&id_med=  -> {"ok":true} when the clinic has an active row in YOUR_DATABASE.clinic
 #   POST /cashapi/sync  {id_clinic, dt_date, med, vers, nb_soins, new_pat} -> one row in YOUR_DATABASE.cash_sync
+#                       per clinic, date and doctor (a new post of the same day replaces it: the program re-posts each load)
 # HTTPS on 127.0.0.1:443 with the certificate made by start.sh. Needs Debian python3-pymysql.
 import json, ssl, sys
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
@@ -44,7 +45,8 @@ class Handler(BaseHTTPRequestHandler):
             return self.answer(400, {"ok": False})
         with db() as c, c.cursor() as cur:
             cur.execute("INSERT INTO cash_sync (id_clinic, dt_date, med, vers, nb_soins, new_pat) "
-                        "VALUES (%s, %s, %s, %s, %s, %s)", v)
+                        "VALUES (%s, %s, %s, %s, %s, %s) ON DUPLICATE KEY UPDATE vers=VALUES(vers), "
+                        "nb_soins=VALUES(nb_soins), new_pat=VALUES(new_pat)", v)
         self.answer(200, {"ok": True})
 
 certs = sys.argv[1]

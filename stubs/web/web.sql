@@ -13,7 +13,7 @@ CREATE TABLE YOUR_DATABASE.med (id_clinic INT NOT NULL, id_med INT NOT NULL, ut 
 CREATE TABLE YOUR_DATABASE.clinic (id_clinic INT PRIMARY KEY, active INT NOT NULL);
 INSERT INTO YOUR_DATABASE.clinic VALUES (1, 1), (2, 0);
 CREATE TABLE YOUR_DATABASE.cash_sync (id INT AUTO_INCREMENT PRIMARY KEY, id_clinic INT, dt_date DATE,
-  med VARCHAR(255), vers INT, nb_soins INT, new_pat INT);
+  med VARCHAR(255), vers INT, nb_soins INT, new_pat INT, UNIQUE KEY cash_key (id_clinic, dt_date, med));
 CREATE USER IF NOT EXISTS 'YOUR_USER'@'%' IDENTIFIED BY 'YOUR_PASSWORD';
 GRANT ALL ON YOUR_DATABASE.* TO 'YOUR_USER'@'%';
 
