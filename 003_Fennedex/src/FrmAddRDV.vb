@@ -7,8 +7,8 @@ Imports System.Net
 
 Public Class FrmAddRDV
     ''' <summary>
-    ''' NH and ND are set by whoever opens the form and are saved as nh and nd. NH also selects the
-    ''' rows to delete. NumRDV 0 means a new appointment.
+    ''' NH and ND are set by whoever opens the form and are saved as nh and nd. NumRDV 0 means a
+    ''' new appointment; otherwise it selects the row to delete.
     ''' </summary>
     Public NH, ND
     Private WithEvents bgWorker As New BackgroundWorker
@@ -182,8 +182,8 @@ Public Class FrmAddRDV
                 ' Fields are read by position: 2 is the name, 5 the address, 6 the phone. Changing
                 ' the column order of patient breaks this.
                 TxtNomPat.Text = RD(2).ToString
-                TxtInfo0.Text = RD(6)
-                TxtInfo1.Text = RD(5)
+                TxtInfo0.Text = RD(6) & ""
+                TxtInfo1.Text = RD(5) & ""
             End If
             LoadPatSoinGLB(PatNum)
             TxtInfo4.Text = Format(SoldePat(TxtNumPat.Text), "#,##")
@@ -645,7 +645,7 @@ Public Class FrmAddRDV
                     cmd.Parameters.AddWithValue("@NumRDV", NumRDV)
                     cmd.Parameters.AddWithValue("@ND", ND)
                     cmd.Parameters.AddWithValue("@NH", NH)
-                    cmd.Parameters.AddWithValue("@DRDV", DebRDV.ToString(FDT))
+                    cmd.Parameters.AddWithValue("@DRDV", Format(DebRDV, FDT))
                     cmd.Parameters.AddWithValue("@MED", TxtMed.Text)
                     cmd.Parameters.AddWithValue("@CodeP", TxtNumPat.Text)
                     cmd.Parameters.AddWithValue("@Patient", Rep(TxtNomPat.Text))
@@ -695,17 +695,13 @@ Public Class FrmAddRDV
         ' The trace is written before the delete runs, so it exists even when the delete fails.
         SaveDeleted("RDV", deletedInfo)
 
-        ' Rows are matched by day, doctor and slot, not by num, so every row for this doctor at
-        ' that slot on that day is removed.
-        Dim SSQL As String = "DELETE FROM Planning WHERE drdv = @Date AND med = @Med AND nh = @NH"
+        ' Only the row of this appointment's number is removed.
+        Dim SSQL As String = "DELETE FROM Planning WHERE num = @NumRDV"
 
         Try
             Using con As New SqlConnection(DataSRC)
                 Using cmd As New SqlCommand(SSQL, con)
-                    ' Only the date part is compared with drdv.
-                    cmd.Parameters.AddWithValue("@Date", RDD.Date)
-                    cmd.Parameters.AddWithValue("@Med", TxtMed.Text)
-                    cmd.Parameters.AddWithValue("@NH", NH)
+                    cmd.Parameters.AddWithValue("@NumRDV", NumRDV)
 
                     con.Open()
                     cmd.ExecuteNonQuery()
@@ -763,7 +759,10 @@ Public Class FrmAddRDV
         Dim telDigits As String = New String(Tel.Where(Function(ch) Char.IsDigit(ch) OrElse ch = "+"c).ToArray())
 
         ' Initiate a phone call
-        RunADB(adbPath, "shell am start -a android.intent.action.CALL -d tel:" & telDigits)
+        Try
+            RunADB(adbPath, "shell am start -a android.intent.action.CALL -d tel:" & telDigits)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub Cmd1_Click(sender As Object, e As EventArgs) Handles Cmd1.Click

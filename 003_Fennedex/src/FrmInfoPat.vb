@@ -227,23 +227,23 @@ Public Class FrmInfoPat
             ' Columns are read by position, so adding or reordering columns in Patient shifts
             ' every index here; only Lock is read by name.
             TxtDEng.Value = CDate(RD(1))
-            TxtPat.Text = CStr(RD(2))
-            TxtDDN.Text = CStr(RD(3))
-            TxtAdr.Text = CStr(RD(5))
+            TxtPat.Text = CStr(RD(2) & "")
+            TxtDDN.Text = CStr(RD(3) & "")
+            TxtAdr.Text = CStr(RD(5) & "")
             TxtTel.Text = RD(6).ToString
             TxtMail.Text = RD(7).ToString
             TxtJob.Text = RD(8).ToString
             TxtMedTrt.Text = RD(9).ToString
             TxtGrp.Text = RD(10).ToString
-            TxtAdrPar.Text = CStr(RD(11))
-            TxtNote.Text = CStr(RD(12))
+            TxtAdrPar.Text = CStr(RD(11) & "")
+            TxtNote.Text = CStr(RD(12) & "")
             TxtMotcst.Text = RD(13).ToString
             TxtPerc.Text = RD(14).ToString
             TxtTelPerc.Text = RD(15).ToString
             If ValInt(RD(16).ToString) = 1 Then OpsSS1.Checked = True Else OpsSS2.Checked = True
             ' Any value other than "M" shows as female, which matches the save side, where an
             ' unchecked OpsM is written as "F".
-            If RD(4) = "M" Then OpsM.Checked = True Else OpsF.Checked = True
+            If RD(4) & "" = "M" Then OpsM.Checked = True Else OpsF.Checked = True
             ' The Tag, not the image, carries the lock state that CmdSave writes back to the Lock
             ' column.
             If CDbl(RD("Lock").ToString) = 1 Then
