@@ -16,6 +16,7 @@ done
 
 # Stand-ins the tests need (a fresh database from g5.sql)
 source stubs/services.sh
+pkill -f "SqlServer.dll --port 14500" && sleep 1 || true  # a stand-in left from an earlier run holds the port
 rm -rf "$root/.run/test"
 start_services "$root/.run/test" 14500
 export FENNEDEX_SQL="Data Source=127.0.0.1,14500;Initial Catalog=G5;User ID=sa;Password=$SQL_PASSWORD"

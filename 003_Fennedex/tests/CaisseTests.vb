@@ -9,6 +9,7 @@ Public Class CaisseTests
     ReadOnly F As FrmCaisse
 
     Sub New()
+        TestDb.StopBoxes()
         PublicVar.DataSRC = Cs : PublicVar.IdClinic = "" : PublicVar.UserName = "ADMIN" : PublicVar.UserType = 1
         PublicVar.ServerName = "127.0.0.1" : PublicVar.TKPrinter = "" : PublicVar.A4Printer = ""
         F = Global.Fennedex.My.MyProject.Forms.FrmCaisse

@@ -40,6 +40,11 @@ Public Module TestDb
         Closer.Start()
     End Sub
 
+    ' For a test that answers the boxes itself.
+    Sub StopBoxes()
+        If Closer IsNot Nothing Then Closer.Stop() : Closer = Nothing
+    End Sub
+
     ' A private control or field of the program's own form.
     Function Part(o As Object, name As String) As Object
         Const F = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public
