@@ -121,16 +121,28 @@ Public Class FrmPat
         With FlexPat
             .DataSource = DT
             .ColHidden(0) = True
-            .ColWidth(1) = .Width * 0.09
             .ColFormat(1) = "dd/MM/yyyy"
+            For I As Integer = 6 To 8
+                .ColFormat(I) = FrmT
+                .ColAlignment(I) = 7
+            Next
+        End With
+        Largeurs()
+    End Sub
+
+    ''' <summary>
+    ''' The widths follow the grid's width, which a maximized form reaches only after Load.
+    ''' </summary>
+    Private Sub Largeurs() Handles FlexPat.Resize
+        With FlexPat
+            If .Cols < 9 Then Exit Sub
+            .ColWidth(1) = .Width * 0.09
             .ColWidth(2) = .Width * 0.1
             .ColWidth(3) = .Width * 0.3
             .ColWidth(4) = .Width * 0.08
             .ColWidth(5) = .Width * 0.15
             For I As Integer = 6 To 8
                 .ColWidth(I) = .Width * 0.08
-                .ColFormat(I) = FrmT
-                .ColAlignment(I) = 7
             Next
         End With
     End Sub
@@ -298,8 +310,14 @@ Public Class FrmPat
         PrintCertificatM.ImprimerCertificatMedical(PatNom, If(PatAge = "", "", PatAge & " ans"), PatSexe, Now.ToString("dd/MM/yyyy"), Convert.ToString(UserName))
     End Sub
 
+    ''' <summary>
+    ''' A new instance, disposed when it closes: under Mono a hidden dialog and the message box it
+    ''' owns are left to the finalizer, which lays out their owner with fonts already freed at exit.
+    ''' </summary>
     Private Sub CmdLien_Click(sender As Object, e As EventArgs) Handles CmdLien.Click
-        frmGenererLienNewPatient.ShowDialog()
+        Using F As New frmGenererLienNewPatient
+            F.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

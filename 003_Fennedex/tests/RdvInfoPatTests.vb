@@ -7,6 +7,10 @@ Imports Fennedex.My
 Public Class RdvInfoPatTests
     Const Med As String = "DR TEST RDV"
 
+    Sub New()
+        Init()
+    End Sub
+
     Private Shared Function NewPat(Name As String, Optional Tel As String = Nothing) As Integer
         Return CInt(Q("INSERT INTO Patient (dateeng, patient, tel) OUTPUT INSERTED.code VALUES ('2024-01-02', @p0, @p1)", Name, If(Tel, DBNull.Value)))
     End Function
