@@ -1,6 +1,8 @@
 /* Stand-in for the Windows DLL functions Fennedex declares (kernel32, user32, mpr; not Microsoft's code):
    only the members Fennedex calls. Mapped by <dllmap> in Fennedex.exe.config. Strings are UTF-8 (Mono marshals
    Ansi so); the INI file is read and written whole, lines end in CRLF, a leading UTF-8 BOM is kept. */
+#include <X11/Xlib.h>
+#include <unistd.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -158,9 +160,35 @@ int WritePrivateProfileString(const char *app, const char *key, const char *valu
     return 1;
 }
 
-/* user32: the window drag of FrmAddRDV. No native window manager call here: both succeed doing nothing. */
+/* user32: the window drag of FrmAddRDV. ReleaseCapture has nothing to release here (X11 ends the grab itself). */
 int ReleaseCapture(void) { return 1; }
-int SendMessage(void *hwnd, int msg, int wparam, int lparam) { (void)hwnd; (void)msg; (void)wparam; (void)lparam; return 0; }
+/* SendMessage(hwnd, WM_NCLBUTTONDOWN, HTCAPTION): the form is dragged by its caption. Under Mono the handle is an X11
+   window: its top-level window follows the pointer until the left button is released. Other messages: 0. */
+static int ignore_x_error(Display *d, XErrorEvent *e) { (void)d; (void)e; return 0; }
+int SendMessage(void *hwnd, int msg, int wparam, int lparam) {
+    (void)lparam;
+    if (msg != 0xA1 || wparam != 2) return 0;
+    Display *d = XOpenDisplay(NULL);
+    if (!d) return 0;
+    XSetErrorHandler(ignore_x_error);
+    Window w = (Window)hwnd, root, parent, *kids, c;
+    unsigned n, mask;
+    while (XQueryTree(d, w, &root, &parent, &kids, &n)) {
+        if (kids) XFree(kids);
+        if (parent == root) break;
+        w = parent;
+    }
+    XWindowAttributes a;
+    int px, py, sx, sy, wx, wy;
+    if (XGetWindowAttributes(d, w, &a) && XQueryPointer(d, root, &root, &c, &sx, &sy, &wx, &wy, &mask))
+        while (XQueryPointer(d, root, &root, &c, &px, &py, &wx, &wy, &mask) && (mask & Button1Mask)) {
+            XMoveWindow(d, w, a.x + px - sx, a.y + py - sy);
+            XFlush(d);
+            usleep(10000);
+        }
+    XCloseDisplay(d);
+    return 0;
+}
 
 /* mpr: network share connections. The share is a local folder here (MONO_IOMAP maps \\Server\Fennedex):
    report NO_ERROR (0). */
