@@ -12,10 +12,11 @@ Public Class CaisseTests
         TestDb.StopBoxes()
         PublicVar.DataSRC = Cs : PublicVar.IdClinic = "" : PublicVar.UserName = "ADMIN" : PublicVar.UserType = 1
         PublicVar.ServerName = "127.0.0.1" : PublicVar.TKPrinter = "" : PublicVar.A4Printer = ""
+        Global.Fennedex.My.MyProject.Forms.FrmCaisse = Nothing ' loaded anew for this user (Load sets the menus by user type)
         F = Global.Fennedex.My.MyProject.Forms.FrmCaisse
         F.Show()
         F.OpsTK.Checked = False
-        F.MenuV1.PerformClick()
+        Click(F.MenuV1)
     End Sub
 
     ' One act of patient P on day D, head of its own group; returns Soins.num.
@@ -54,16 +55,23 @@ Public Class CaisseTests
         Return -1
     End Function
 
+    ' The menu item's Click as the user's choice raises it (ToolStrip items of a menu that isn't open may not click).
+    Sub Click(item As ToolStripItem)
+        TestDb.CallPrivate(F, item.Name & "_Click", item, EventArgs.Empty)
+    End Sub
+
     ' Answers the next modal boxes the program opens, in turn: InputBox text, or the default button of a MsgBox.
     Shared Sub Answer(ParamArray texts() As String)
         Dim i = 0, last As Form = Nothing
+        Dim before = Application.OpenForms.Cast(Of Form).ToList()
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim box = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x IsNot last)
-                               If box Is Nothing Then Exit Sub
-                               last = box
+                               Dim box = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x IsNot last AndAlso Not before.Contains(x))
+                               If box Is Nothing OrElse Not box.Visible Then Exit Sub ' not yet shown: its controls may still be missing
+                               ' The answer is typed, then confirmed on a later tick, once the box's own default text is in.
                                Dim tb = box.Controls.OfType(Of TextBox).FirstOrDefault()
-                               If tb IsNot Nothing Then tb.Text = texts(i)
+                               If tb IsNot Nothing AndAlso tb.Text <> texts(i) Then tb.Text = texts(i) : Exit Sub
+                               last = box
                                Dim ok = If(TryCast(box.AcceptButton, Button), box.Controls.OfType(Of Button).First())
                                ok.PerformClick()
                                i += 1 : If i = texts.Length Then t.Stop()
@@ -105,16 +113,16 @@ Public Class CaisseTests
         Dim d = Day(2, 3) : Day(2, 4)
         Dim n = Act(d, "C9 Patient", "DR A", 700, 100)
         Show(d) : RowOf(n)
-        Answer("250") : F.MenuModVers.PerformClick()
+        Answer("250") : Click(F.MenuModVers)
         Assert.Equal(250, CInt(Q("SELECT vers FROM Soins WHERE num=@d", n)))
-        RowOf(n) : F.PaiCIB.PerformClick()
+        RowOf(n) : Click(F.PaiCIB)
         Assert.Equal(1, CInt(Q("SELECT oldnum FROM Soins WHERE num=@d", n)))
         Assert.Contains("CIB : 250", CStr(F.LblInfosTTL.Tag))
-        RowOf(n) : Answer(d.AddDays(1).ToShortDateString()) : F.MenuModeDate.PerformClick()
+        RowOf(n) : Answer(d.AddDays(1).ToShortDateString()) : Click(F.MenuModeDate)
         Assert.Equal(d.AddDays(1), CDate(Q("SELECT dates FROM Soins WHERE num=@d", n)))
         Assert.Equal(-1, RowOf(n))
         Show(d.AddDays(1)) : RowOf(n)
-        Answer("Yes") : F.MenuCaisseDel.PerformClick()
+        Answer("Yes") : Click(F.MenuCaisseDel)
         Assert.Equal(1, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
         Assert.Equal(0, F.FlexCaisse.Rows - 1)
     End Sub
@@ -124,7 +132,7 @@ Public Class CaisseTests
         Dim n = Act(d, "C9b Patient", "DR A", 700, 100)
         Q("UPDATE Soins SET num0=(SELECT num0 FROM Soins WHERE num=@d) WHERE num=@pat", n, Act(d, "C9b Patient", "DR A", 0, 50))
         Show(d) : RowOf(n)
-        Answer("Yes", "OK") : F.MenuCaisseDel.PerformClick()
+        Answer("Yes", "OK") : Click(F.MenuCaisseDel)
         Assert.Equal(0, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
     End Sub
 
@@ -134,11 +142,11 @@ Public Class CaisseTests
         Act(d, "C3 Patient", "DR B", 0, 70, agent:="AG1")
         Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C3 Patient", "DR C", 0, 999, agent:="AG3"))
         Show(d)
-        F.MenuV3.PerformClick()
+        Click(F.MenuV3)
         Dim g = F.FlexCaisse
         Dim totals = Enumerable.Range(1, g.Rows - 1).ToDictionary(Function(r) g.TextMatrix(r, 0), Function(r) Val(g.TextMatrix(r, g.Cols - 1)))
         Assert.Equal(New Dictionary(Of String, Double) From {{"DR A", 140}, {"DR B", 70}}, totals)
-        F.MenuV2.PerformClick()
+        Click(F.MenuV2)
         Assert.Equal(3, F.FlexCaisse.Rows - 1)
     End Sub
 
