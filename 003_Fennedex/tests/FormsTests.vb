@@ -11,6 +11,7 @@ Public Class FormsTests
     End Function
 
     Private Shared Function OpenPat(P As Integer) As FrmPat
+        PublicVar.UserType = 1 ' the admin, who sees the phone
         Dim F = MyProject.Forms.FrmPat
         F.NPAT = P : F.TimeOpen = Today
         F.Show()
