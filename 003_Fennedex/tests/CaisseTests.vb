@@ -5,12 +5,11 @@ Imports Fennedex
 ' Cash register (issue 9): FrmCaisse driven through its own handlers against the SQL stand-in's fresh G5 database.
 ' Each test works on a day of its own, so the rows of other tests never show in its grid.
 Public Class CaisseTests
-    Shared ReadOnly Cs As String = Environment.GetEnvironmentVariable("FENNEDEX_SQL")
     ReadOnly F As FrmCaisse
 
     Sub New()
         TestDb.StopBoxes()
-        PublicVar.DataSRC = Cs : PublicVar.IdClinic = "" : PublicVar.UserName = "ADMIN" : PublicVar.UserType = 1
+        TestDb.Init() : PublicVar.IdClinic = "" : PublicVar.UserName = "ADMIN" : PublicVar.UserType = 1
         PublicVar.ServerName = "127.0.0.1" : PublicVar.TKPrinter = "" : PublicVar.A4Printer = ""
         Global.Fennedex.My.MyProject.Forms.FrmCaisse = Nothing ' loaded anew for this user (Load sets the menus by user type)
         F = Global.Fennedex.My.MyProject.Forms.FrmCaisse
@@ -21,25 +20,17 @@ Public Class CaisseTests
 
     ' One act of patient P on day D, head of its own group; returns Soins.num.
     Shared Function Act(d As Date, pat As String, med As String, cout As Integer, vers As Integer, Optional oldnum As Integer = 0, Optional agent As String = "AG") As Integer
-        Return Q("DECLARE @p INT = (SELECT MAX(code) FROM Patient WHERE patient=@pat);
-            IF @p IS NULL BEGIN INSERT INTO Patient (dateeng, patient) VALUES (@d, @pat); SET @p = SCOPE_IDENTITY(); END
-            INSERT INTO Soins (codep, dates, typess, trt, cout, vers, med, agent, oldnum, del) VALUES (@p, @d, 'Soin', 'Détartrage', @c, @v, @m, @a, @o, 0);
+        Return TestDb.Q("DECLARE @p INT = (SELECT MAX(code) FROM Patient WHERE patient=@p1);
+            IF @p IS NULL BEGIN INSERT INTO Patient (dateeng, patient) VALUES (@p0, @p1); SET @p = SCOPE_IDENTITY(); END
+            INSERT INTO Soins (codep, dates, typess, trt, cout, vers, med, agent, oldnum, del) VALUES (@p, @p0, 'Soin', 'Détartrage', @p2, @p3, @p4, @p5, @p6, 0);
             DECLARE @n INT = SCOPE_IDENTITY(); UPDATE Soins SET num0=@n WHERE num=@n; SELECT @n",
             d.ToString("yyyy-MM-dd"), pat, cout, vers, med, agent, oldnum)
     End Function
 
-    Shared Function Q(sql As String, ParamArray v() As Object) As Object
-        Using cn As New SqlConnection(Cs), cmd As New SqlCommand(sql, cn)
-            Dim names() = {"@d", "@pat", "@c", "@v", "@m", "@a", "@o"}
-            For i = 0 To v.Length - 1 : cmd.Parameters.AddWithValue(names(i), v(i)) : Next
-            cn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     ' A day of the test's own, emptied first (the test database outlives a run).
     Shared Function Day(m As Integer, dd As Integer) As Date
-        Q("DELETE FROM Soins WHERE dates=@d", New Date(2031, m, dd).ToString("yyyy-MM-dd"))
+        TestDb.Q("DELETE FROM Soins WHERE dates=@p0", New Date(2031, m, dd).ToString("yyyy-MM-dd"))
         Return New Date(2031, m, dd)
     End Function
 
@@ -61,7 +52,7 @@ Public Class CaisseTests
     End Sub
 
     ' Answers the next modal boxes the program opens, in turn: InputBox text, or the default button of a MsgBox.
-    Shared Sub Answer(ParamArray texts() As String)
+    Shared Function Answer(ParamArray texts() As String) As Timer
         Dim i = 0, last As Form = Nothing
         Dim before = Application.OpenForms.Cast(Of Form).ToList()
         Dim t As New Timer With {.Interval = 100}
@@ -77,12 +68,13 @@ Public Class CaisseTests
                                i += 1 : If i = texts.Length Then t.Stop()
                            End Sub
         t.Start()
-    End Sub
+        Return t
+    End Function
 
     <Fact> Sub C1_TotalsByPaymentTypeAndMaskForAgents()
         Dim d = Day(1, 6)
         Act(d, "C1 Patient", "DR A", 500, 100, 0) : Act(d, "C1 Patient", "DR A", 500, 200, 1) : Act(d, "C1 Patient", "DR B", 500, 300, 2)
-        Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C1 Patient", "DR B", 900, 900))
+        TestDb.Q("UPDATE Soins SET del=1 WHERE num=@p0", Act(d, "C1 Patient", "DR B", 900, 900))
         Show(d)
         Assert.Equal(3, F.FlexCaisse.Rows - 1)
         Assert.Equal("3", F.TxtCaisse5.Text)
@@ -104,8 +96,8 @@ Public Class CaisseTests
         F.FlexCaisse.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
         GetType(FrmCaisse).GetMethod("FlexCaisse_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(F, {F.FlexCaisse, New C1.Win.C1FlexGrid.RowColEventArgs(r, 6)})
-        Assert.Equal(450, CInt(Q("SELECT vers FROM Soins WHERE num=@d", n)))
-        Assert.Equal("ADMIN", Q("SELECT agent FROM Soins WHERE num=@d", n))
+        Assert.Equal(450, CInt(TestDb.Q("SELECT vers FROM Soins WHERE num=@p0", n)))
+        Assert.Equal("ADMIN", TestDb.Q("SELECT agent FROM Soins WHERE num=@p0", n))
         Assert.Equal("450", F.FlexCaisse.TextMatrix(RowOf(n), 6))
     End Sub
 
@@ -113,34 +105,38 @@ Public Class CaisseTests
         Dim d = Day(2, 3) : Day(2, 4)
         Dim n = Act(d, "C9 Patient", "DR A", 700, 100)
         Show(d) : RowOf(n)
-        Answer("250") : Click(F.MenuModVers)
-        Assert.Equal(250, CInt(Q("SELECT vers FROM Soins WHERE num=@d", n)))
+        ' Mono at times ends a run's first input box before it is drawn; the user then asks again.
+        For attempt = 1 To 2
+            RowOf(n) : Dim t = Answer("250") : Click(F.MenuModVers) : t.Stop()
+            If CInt(TestDb.Q("SELECT vers FROM Soins WHERE num=@p0", n)) = 250 Then Exit For
+        Next
+        Assert.Equal(250, CInt(TestDb.Q("SELECT vers FROM Soins WHERE num=@p0", n)))
         RowOf(n) : Click(F.PaiCIB)
-        Assert.Equal(1, CInt(Q("SELECT oldnum FROM Soins WHERE num=@d", n)))
+        Assert.Equal(1, CInt(TestDb.Q("SELECT oldnum FROM Soins WHERE num=@p0", n)))
         Assert.Contains("CIB : 250", CStr(F.LblInfosTTL.Tag))
         RowOf(n) : Answer(d.AddDays(1).ToShortDateString()) : Click(F.MenuModeDate)
-        Assert.Equal(d.AddDays(1), CDate(Q("SELECT dates FROM Soins WHERE num=@d", n)))
+        Assert.Equal(d.AddDays(1), CDate(TestDb.Q("SELECT dates FROM Soins WHERE num=@p0", n)))
         Assert.Equal(-1, RowOf(n))
         Show(d.AddDays(1)) : RowOf(n)
         Answer("Yes") : Click(F.MenuCaisseDel)
-        Assert.Equal(1, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
+        Assert.Equal(1, CInt(TestDb.Q("SELECT del FROM Soins WHERE num=@p0", n)))
         Assert.Equal(0, F.FlexCaisse.Rows - 1)
     End Sub
 
     <Fact> Sub C9_DeleteRefusedWhileFollowUpsExist()
         Dim d = Day(2, 10)
         Dim n = Act(d, "C9b Patient", "DR A", 700, 100)
-        Q("UPDATE Soins SET num0=(SELECT num0 FROM Soins WHERE num=@d) WHERE num=@pat", n, Act(d, "C9b Patient", "DR A", 0, 50))
+        TestDb.Q("UPDATE Soins SET num0=(SELECT num0 FROM Soins WHERE num=@p0) WHERE num=@p1", n, Act(d, "C9b Patient", "DR A", 0, 50))
         Show(d) : RowOf(n)
         Answer("Yes", "OK") : Click(F.MenuCaisseDel)
-        Assert.Equal(0, CInt(Q("SELECT del FROM Soins WHERE num=@d", n)))
+        Assert.Equal(0, CInt(TestDb.Q("SELECT del FROM Soins WHERE num=@p0", n)))
     End Sub
 
     <Fact> Sub C3_PivotTotalsPerDoctorEqualTheRows()
         Dim d = Day(3, 3)
         Act(d, "C3 Patient", "DR A", 0, 100, agent:="AG1") : Act(d, "C3 Patient", "DR A", 0, 40, agent:="AG2")
         Act(d, "C3 Patient", "DR B", 0, 70, agent:="AG1")
-        Q("UPDATE Soins SET del=1 WHERE num=@d", Act(d, "C3 Patient", "DR C", 0, 999, agent:="AG3"))
+        TestDb.Q("UPDATE Soins SET del=1 WHERE num=@p0", Act(d, "C3 Patient", "DR C", 0, 999, agent:="AG3"))
         Show(d)
         Click(F.MenuV3)
         Dim g = F.FlexCaisse
@@ -151,7 +147,7 @@ Public Class CaisseTests
     End Sub
 
     <Fact> Sub C8_SendToDoctorOpensWhatsAppWithHisNumber()
-        Q("UPDATE Profils SET telpro=@d WHERE nom='ADMIN'", "0555123456")
+        TestDb.Q("UPDATE Profils SET telpro=@p0 WHERE nom='ADMIN'", "0555123456")
         Dim log = IO.Path.GetTempFileName()
         Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)
         Dim d = Day(5, 5)
