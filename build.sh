@@ -27,7 +27,7 @@ run_xunit() { # $1 = test output folder, $2 = test dll
   cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$1/"
   cp stubs/Config.ini "$1/"
   /usr/bin/python3 stubs/ai/make_model.py "$1/"
-  (cd "$1" && timeout 1200 xvfb-run -a -s "-screen 0 1400x1000x24" mono xunit.console.exe "$2" -xml "$1/result.xml" -parallel none -noshadow) || true
+  (cd "$1" && timeout 1200 xvfb-run -a -s "-screen 0 1920x1080x24" mono xunit.console.exe "$2" -xml "$1/result.xml" -parallel none -noshadow) || true
   local a; a=$(grep -o '<assembly [^>]*' "$1/result.xml" 2>/dev/null) || { fail=$((fail + 1)); return; }
   n() { echo "$a" | grep -o " $1=\"[0-9]*\"" | tr -dc 0-9; }
   pass=$((pass + $(n passed))); fail=$((fail + $(n failed) + $(n errors)))

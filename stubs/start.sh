@@ -14,4 +14,4 @@ case "${1:-fennedex}" in
 esac
 export PATH=$root/stubs/bin:$PATH MONO_IOMAP=all LANG=fr_FR.UTF-8
 cd "$dir"
-if [ -n "${DISPLAY:-}" ]; then mono "$exe"; else xvfb-run -a -s "-screen 0 1400x1000x24" mono "$exe"; fi
+if [ -n "${DISPLAY:-}" ]; then mono "$exe"; else xvfb-run -a -s "-screen 0 1920x1080x24" mono "$exe"; fi

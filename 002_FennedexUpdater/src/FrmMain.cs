@@ -76,7 +76,7 @@ namespace Fennedex_Updater
             setLabelTxt("Copy bytes : (0/" + (TotalByte * 100).ToString() + ")", Label3);
 
             // copy the byte source file to the dest folder
-            while (fs.Position < TotalByte)
+            while (fs.Position <= TotalByte)
             {
                 // code to canceling process
                 if (BackgroundWorker1.CancellationPending)
@@ -144,7 +144,7 @@ namespace Fennedex_Updater
         // method for start the selrero after the update
         private void RunSelrero()
         {
-            Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\Fennedex.exe");
+            Process.Start(Path.Combine(My.MyProject.Application.Info.DirectoryPath, "Fennedex.exe"));
         }
 
         // start copy on the source given path

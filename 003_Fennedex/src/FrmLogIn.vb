@@ -660,9 +660,9 @@ Public Class FrmLogIN
         Try
             ' Lancer la vérification en tâche de fond (asynchrone)
             Dim SrcDir As Date = Await Task.Run(Function()
-                                                    Return File.GetLastWriteTime("\\" & PublicVar.ServerName & "\Fennedex\Update\Fennedex.EXE")
+                                                    Return File.GetLastWriteTime("\\" & PublicVar.ServerName & "\Fennedex\Update\Fennedex.exe")
                                                 End Function)
-            Dim frev As Date = File.GetLastWriteTime(AppDomain.CurrentDomain.BaseDirectory + "\fennedex.exe")
+            Dim frev As Date = File.GetLastWriteTime(AppDomain.CurrentDomain.BaseDirectory + "\Fennedex.exe")
             If Not (SrcDir > frev) Then
                 Return
             End If

@@ -62,6 +62,7 @@ Public Class FrmMain
         Me.Close()
     End Sub
     Private Sub CmdRDV1_Click(sender As Object, e As EventArgs) Handles CmdRDV1.Click, TTLRDV.Click, InfoRDV.Click, picFrmRDV.Click
+        FrmRDV.RDVNPat = 0
         FrmRDV.Show()
         Me.Hide()
         FrmRDV.Focus()

@@ -84,6 +84,7 @@ Public Class FrmPat
         Dim i As Integer = TxtActMed.Items.IndexOf(Convert.ToString(UserName))
         If i < 0 Then i = TxtActMed.Items.IndexOf(PatMed)
         TxtActMed.SelectedIndex = i
+        If TxtActSoin.Text <> "" Then LblActCout.Text = Format(SoinCout(TxtActSoin.Text, NPAT), FrmT)
         LoadActes()
     End Sub
 
@@ -256,7 +257,8 @@ Public Class FrmPat
 
     Private Function ChoisirImage() As String
         Using Dlg As New OpenFileDialog With {.InitialDirectory = DossierPat(), .Filter = "Images|*.jpg;*.jpeg;*.png;*.bmp|Tous les fichiers|*.*"}
-            If Dlg.ShowDialog() = DialogResult.OK Then Return Dlg.FileName
+            ' Mono's dialog joins the picked name to the backslash folder with "/"; GDI+ (RapportIA) takes only one kind.
+            If Dlg.ShowDialog() = DialogResult.OK Then Return Dlg.FileName.Replace("\"c, IO.Path.DirectorySeparatorChar)
         End Using
         Return ""
     End Function

@@ -36,7 +36,8 @@ Public Module PrintCertificatM
         Username = pUsername
 
         ' 2. Configuration de l'imprimante A5
-        PD.PrinterSettings.PrinterName = PublicVar.A5Printer
+        ' Mono's setter throws for a name it doesn't know; IsValid below then says so.
+        Try : PD.PrinterSettings.PrinterName = PublicVar.A5Printer : Catch : End Try
 
         ' 3. Validation de l'imprimante sélectionnée
         If Not PD.PrinterSettings.IsValid Then

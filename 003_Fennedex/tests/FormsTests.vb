@@ -48,6 +48,11 @@ Public Class FormsTests
         TestDb.CallPrivate(F, "CmdAddAct_Click", F, EventArgs.Empty)
         Assert.Equal("4|Panoramique P2|800|500|DR FORMS", TestDb.Q("SELECT typess + '|' + trt + '|' + CAST(cout AS varchar) + '|' + CAST(vers AS varchar) + '|' + med FROM Soins WHERE codep = @p0", P))
         Assert.Equal("300", F.FlexPat.TextMatrix(1, 8))
+        ' The file of a patient of another group shows that group's tariff.
+        F.NPAT = NewPat("P2 FORMS Grp3")
+        TestDb.Q("DELETE FROM Conv; INSERT INTO Conv (ST3) VALUES ('P2 GRP'); UPDATE ListSoin SET tarif3 = 600 WHERE soin = 'Panoramique P2'; UPDATE Patient SET groupe = 'P2 GRP' WHERE code = @p0", F.NPAT)
+        F.LoadDosPat()
+        Assert.Equal("600", F.LblActCout.Text)
     End Sub
 
     <Fact>
@@ -61,6 +66,12 @@ Public Class FormsTests
         Dim Rows = Enumerable.Range(1, F.FlexRDV.Rows - 1).Select(Function(i) String.Join("|", Enumerable.Range(0, 4).Select(Function(c) F.FlexRDV.TextMatrix(i, c))))
         Assert.Contains("10:30|R1 FORMS Pat|Détartrage|Confirmé", Rows)
         Assert.Contains("11:00|||", Rows)
+        ' Left hidden for a patient's file (FrmAddRDV's file button), then opened from the main screen's tile: no
+        ' patient is preselected.
+        F.RDVNPat = NewPat("R1 FORMS Pat")
+        F.Hide()
+        TestDb.CallPrivate(MyProject.Forms.FrmMain, "CmdRDV1_Click", F, EventArgs.Empty)
+        Assert.Equal("", F.LblRdvPat.Text)
     End Sub
 
     <Fact>

@@ -36,15 +36,30 @@ Public Class LoginTests
         Assert.True(CBool(TestDb.CallPrivate(f, "ExistLog", "PWDUSER", "new")))
     End Sub
 
+    ' A Fennedex.exe on the share newer than the one beside the program is offered once (no Fennedex_Updater.exe here,
+    ' so UpdProf writes Updater.json); once the copy is as new, nothing is offered.
     <Fact>
-    Sub F2_UpdateWritesUpdaterJsonWithFolders()
+    Sub F2_NewerExeOnTheShareOfferedOnce_UpdaterJsonWithFolders()
         Fennedex.PublicVar.ServerName = "Server"
         IO.Directory.CreateDirectory("/Server/Fennedex/Update")
+        Dim share = "/Server/Fennedex/Update/Fennedex.exe", json = IO.Path.Combine(Windows.Forms.Application.StartupPath, "Updater.json")
+        Dim local = IO.File.GetLastWriteTime(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fennedex.exe"))
+        Threading.SynchronizationContext.SetSynchronizationContext(New Windows.Forms.WindowsFormsSynchronizationContext())
+        IO.File.WriteAllText(share, "")
+        IO.File.Delete(json)
         Try
-            Fennedex.My.MyProject.Forms.FrmLogIN.UpdProf()
-        Catch ex As ComponentModel.Win32Exception ' no opener for Updater.bat here
+            For Each days In {1, 0}
+                IO.File.SetLastWriteTime(share, local.AddDays(days))
+                TestDb.CloseBoxes()
+                TestDb.CallPrivate(Fennedex.My.MyProject.Forms.FrmLogIN, "TestUPD")
+                Dim t = Now.AddSeconds(2)
+                While Now < t : Windows.Forms.Application.DoEvents() : End While
+                Assert.Equal(If(days = 1, {"Nouvelle mise à jour disponible."}, New String() {}), TestDb.Boxes)
+            Next
+        Finally
+            IO.File.Delete(share)
         End Try
-        Dim j = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(IO.Path.Combine(Windows.Forms.Application.StartupPath, "Updater.json")))
+        Dim j = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(json))
         Assert.True(IO.Directory.Exists(j("SrcFile").ToString()))
         Assert.Equal(AppDomain.CurrentDomain.BaseDirectory, j("DstFile").ToString())
     End Sub

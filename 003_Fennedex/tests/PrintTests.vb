@@ -91,6 +91,11 @@ Public Class PrintTests
         Assert.True(IsPrinterInstalled("PDF"), "CUPS queue PDF missing: run stubs/cups.sh")
         PrintCertificatM.ImprimerCertificatMedical("Print Patient", "42 ans", "F", "06/05/2032", "ADMIN")
         Assert.Equal(1, Pages(Nothing, GetType(PrintCertificatM), "PD_PrintPage", 583, 827, New Margins(40, 40, 40, 40)))
+        ' An A5 printer that isn't installed gets the module's own box.
+        PublicVar.A5Printer = "Absente"
+        TestDb.CloseBoxes()
+        PrintCertificatM.ImprimerCertificatMedical("Print Patient", "42 ans", "F", "06/05/2032", "ADMIN")
+        Assert.Equal({"L'imprimante A5 n'est pas disponible :" & vbCrLf & vbCrLf & "Absente"}, TestDb.Boxes)
     End Sub
 
     <Fact> Sub CtoPDF_WritesPdfBesideDocx()

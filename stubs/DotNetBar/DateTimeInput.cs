@@ -2,6 +2,7 @@
 // DateTimeInput: a date picker built on the WinForms DateTimePicker (Value, Text, MinDate, ValueChanged).
 using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Windows.Forms;
 using DevComponents.DotNetBar;
 
@@ -43,6 +44,20 @@ namespace DevComponents.Editors.DateTimeAdv
         {
             get { return base.Text; }
             set { DateTime d; if (DateTime.TryParse(value, out d)) Value = d; }
+        }
+
+        // Mono paints the date area white whatever BackColor is: a BackgroundStyle colour (dark theme) is painted
+        // again here with the text in ForeColor, in the highlight colours while the box has the focus.
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            if (BackColor.ToArgb() == SystemColors.Window.ToArgb()) return;
+            Rectangle r = ClientRectangle;
+            r.Width -= SystemInformation.VerticalScrollBarWidth;
+            r.Inflate(-2, -2);
+            using (var b = new SolidBrush(Focused ? SystemColors.Highlight : BackColor)) e.Graphics.FillRectangle(b, r);
+            TextRenderer.DrawText(e.Graphics, Text, Font, r, Focused ? SystemColors.HighlightText : ForeColor,
+                TextFormatFlags.Left | TextFormatFlags.VerticalCenter);
         }
 
         protected override void OnDropDown(EventArgs e) { open = true; base.OnDropDown(e); }

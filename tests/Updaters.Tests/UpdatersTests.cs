@@ -66,7 +66,7 @@ public class UpdatersTests : IDisposable
         string name = "t" + Guid.NewGuid().ToString("N") + ".txt", keep = "k" + name;
         bool madeRoot = !Directory.Exists("/server"), madeExe = !File.Exists(exe);
         Directory.CreateDirectory(upd);
-        if (madeExe) File.WriteAllBytes(exe, new byte[5000]);
+        if (madeExe) File.WriteAllBytes(exe, new byte[4097]); // 4096·k + 1 bytes: the last one must be copied too
         File.WriteAllText(Path.Combine(upd, name), "new");
         File.WriteAllText(Path.Combine(upd, keep), "new");
         File.WriteAllText(Path.Combine(dir, keep), "mine");
