@@ -84,7 +84,7 @@ Public Class FrmPat
         Dim i As Integer = TxtActMed.Items.IndexOf(Convert.ToString(UserName))
         If i < 0 Then i = TxtActMed.Items.IndexOf(PatMed)
         TxtActMed.SelectedIndex = i
-        If TxtActSoin.Text <> "" Then LblActCout.Text = Format(SoinCout(TxtActSoin.Text, NPAT), FrmT)
+        If TxtActSoin.Text <> "" Then TxtActSoin_SelectedIndexChanged(TxtActSoin, EventArgs.Empty)
         LoadActes()
     End Sub
 
