@@ -32,7 +32,8 @@ namespace Fennedex_Updater
 
             for (int i = 0; i <= getProcess.Count() - 1; i++)
             {
-                getProcess[i].CloseMainWindow();
+                if (getProcess[i].CloseMainWindow())
+                    getProcess[i].WaitForExit(8000);
             }
 
             // 1 Give Name Like "C:\UpdateFile\setup.exe" as File Location
@@ -52,10 +53,10 @@ namespace Fennedex_Updater
             string[] Filepart = fileTargetLocation.Split('\\');
             string namefile = Filepart[Filepart.Count() - 1];
 
-            FileStream fs = new FileStream(fileTargetLocation, FileMode.Open); // open the source file
+            FileStream fs = new FileStream(fileTargetLocation, FileMode.Open, FileAccess.Read); // open the source file
             FileStream fd = new FileStream(Destinydirectory + @"\" + namefile, FileMode.Create, FileAccess.Write, FileShare.None); // create the destination file
 
-            long TotalByte = fs.Length - 1;
+            long TotalByte = fs.Length;
             byte[] buffer = new byte[4097];
             int sRead = 0;
             double prc, totbyte;
@@ -76,7 +77,7 @@ namespace Fennedex_Updater
             setLabelTxt("Copy bytes : (0/" + (TotalByte * 100).ToString() + ")", Label3);
 
             // copy the byte source file to the dest folder
-            while (fs.Position <= TotalByte)
+            while (fs.Position < TotalByte)
             {
                 // code to canceling process
                 if (BackgroundWorker1.CancellationPending)
@@ -121,7 +122,11 @@ namespace Fennedex_Updater
         // this part get trigered when process complete
         private void BackgroundWorker1_RunWorkerCompleted(object sender, System.ComponentModel.RunWorkerCompletedEventArgs e)
         {
-            if (e.Cancelled) // copy cancel
+            if (e.Error != null) // copy failed
+            {
+                Interaction.MsgBox(e.Error.Message, MsgBoxStyle.OkOnly, "Fennedex UPDATER");
+            }
+            else if (e.Cancelled) // copy cancel
             {
                 Interaction.MsgBox("Copy canceled!", MsgBoxStyle.OkOnly);
             }
