@@ -81,6 +81,25 @@ public class UpdatersTests : IDisposable
             Assert.Equal("new", File.ReadAllText(Path.Combine(dir, name)));
             Assert.Equal("mine", File.ReadAllText(Path.Combine(dir, keep)));
             Assert.Equal(File.ReadAllBytes(exe), File.ReadAllBytes(Path.Combine(dir, "Fennedex.exe")));
+
+            // a share it can't read: the worker's error is told, not a finished update
+            Set(f, "fileTargetLocation", Path.Combine(dir, "absent.exe"));
+            var err = Assert.Throws<TargetInvocationException>(() => Call(f, "BackgroundWorker1_DoWork", null, new DoWorkEventArgs(null))).InnerException;
+            var boxes = new List<string>();
+            var closer = new System.Windows.Forms.Timer { Interval = 50 };
+            closer.Tick += (s, e) =>
+            {
+                foreach (var b in System.Linq.Enumerable.ToList(System.Linq.Enumerable.OfType<System.Windows.Forms.Form>(System.Windows.Forms.Application.OpenForms)))
+                    if (b.GetType().Name == "MessageBoxForm")
+                    {
+                        boxes.Add((string)b.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(b));
+                        b.Close();
+                    }
+            };
+            closer.Start();
+            Call(f, "BackgroundWorker1_RunWorkerCompleted", null, new RunWorkerCompletedEventArgs(null, err, false));
+            closer.Stop();
+            Assert.Equal(new[] { err.Message }, boxes);
         }
         finally
         {
