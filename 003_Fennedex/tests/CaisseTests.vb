@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports Fennedex
 
-' Cash register (issue 9): FrmCaisse driven through its own handlers against the SQL stand-in's fresh G5 database.
+' Cash register: FrmCaisse driven through its own handlers against the SQL stand-in's fresh G5 database.
 ' Each test works on a day of its own, so the rows of other tests never show in its grid.
 Public Class CaisseTests
     ReadOnly F As FrmCaisse

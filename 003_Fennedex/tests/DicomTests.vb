@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Imports FellowOakDicom
 Imports Fennedex
 
-' DICOM (issue 13): the program's receiver driven by dcmtk as the modality (K1), and the cone-beam viewer on a phantom
+' DICOM: the program's receiver driven by dcmtk as the modality (K1), and the cone-beam viewer on a phantom
 ' made with dcmtk's dump2dcm (K2).
 Public Class DicomTests
     ' Runs a shell command line and returns what it printed.

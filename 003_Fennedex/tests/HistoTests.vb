@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Fennedex
 Imports Fennedex.My
 
-' History (issue 10): FrmHisto driven through its own handlers on the test database. Each test works on a month
+' History: FrmHisto driven through its own handlers on the test database. Each test works on a month
 ' of 2033 and on names of its own, so the rows of other tests never show in its grids.
 Public Class HistoTests
     ' Names of this run, so that the rows of an earlier run on the same database never match.

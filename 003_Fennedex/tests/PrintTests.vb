@@ -5,7 +5,7 @@ Imports System.Drawing.Printing
 Imports System.Reflection
 Imports Fennedex
 
-' Printing (issue 12): each job's own page handler drawn into bitmaps (100 dpi, so 1 px = 1/100 in, the print unit)
+' Printing: each job's own page handler drawn into bitmaps (100 dpi, so 1 px = 1/100 in, the print unit)
 ' for rows put in the test database. Jobs that go through a form or module print to the CUPS queue PDF (stubs/cups.sh).
 Public Class PrintTests
     ' Acts of one patient on day d (one doctor, agent AG, 1000 due, 400 paid); returns the patient code.
