@@ -13,8 +13,8 @@ namespace Fennedex_Updater
     {
         private string fileTargetLocation; // Name of file which is getting copied
         private string Destinydirectory; // Location To copy File To
-        private object FS = @"\\server\Fennedex\Update";
-        private object FD = My.MyProject.Application.Info.DirectoryPath;
+        private string FS = @"\\server\Fennedex\Update";
+        private string FD = My.MyProject.Application.Info.DirectoryPath;
 
         public FrmMain()
         {
@@ -62,14 +62,14 @@ namespace Fennedex_Updater
             double prc, totbyte;
 
             // get all file in update folder 
-            var UpdateFolf = My.MyProject.Computer.FileSystem.GetFiles(Conversions.ToString(FS));
+            var UpdateFiles = My.MyProject.Computer.FileSystem.GetFiles(FS);
 
             // and copy only the files missing in the destination folder
-            foreach (var FileFold in UpdateFolf)
+            foreach (var UpdateFile in UpdateFiles)
             {
-                if (!My.MyProject.Computer.FileSystem.FileExists(Conversions.ToString(FD + @"\" + Path.GetFileName(FileFold))))
+                if (!My.MyProject.Computer.FileSystem.FileExists(FD + @"\" + Path.GetFileName(UpdateFile)))
                 {
-                    My.MyProject.Computer.FileSystem.CopyFile(Conversions.ToString(FS + @"\" + Path.GetFileName(FileFold)), Conversions.ToString(FD + @"\" + Path.GetFileName(FileFold)), false);
+                    My.MyProject.Computer.FileSystem.CopyFile(FS + @"\" + Path.GetFileName(UpdateFile), FD + @"\" + Path.GetFileName(UpdateFile), false);
                 }
             }
 
@@ -90,8 +90,8 @@ namespace Fennedex_Updater
                 BackgroundWorker1.ReportProgress(Convert.ToInt32(Math.Round(fs.Position / (double)TotalByte * 100.0d)));
 
                 // update progresslabel
-                totbyte = Conversion.Val((TotalByte * 100).ToString());
-                prc = Conversion.Val(checked((int)fs.Position).ToString());
+                totbyte = TotalByte * 100;
+                prc = fs.Position;
 
                 setLabelTxt(Strings.Format(prc / totbyte * 10000.0d, "0") + "%", Label3);
 
@@ -109,7 +109,7 @@ namespace Fennedex_Updater
         // update source and destination path on the copy
         private void StartCopy()
         {
-            TxtFold.Text = Conversions.ToString("From  " + FS + "\r\n" + " To  " + FD);
+            TxtFold.Text = "From  " + FS + "\r\n" + " To  " + FD;
             BackgroundWorker1.RunWorkerAsync(); // start backgroundworker here
         }
 
