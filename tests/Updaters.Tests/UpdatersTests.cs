@@ -2,7 +2,9 @@ using System;
 using System.ComponentModel;
 using System.Collections.Generic;
 using System.IO;
+using System.Linq;
 using System.Reflection;
+using System.Windows.Forms;
 using Xunit;
 
 // Both updaters' jobs, through their forms' own code (run under xvfb-run with MONO_IOMAP=all).
@@ -86,10 +88,10 @@ public class UpdatersTests : IDisposable
             Set(f, "fileTargetLocation", Path.Combine(dir, "absent.exe"));
             var err = Assert.Throws<TargetInvocationException>(() => Call(f, "BackgroundWorker1_DoWork", null, new DoWorkEventArgs(null))).InnerException;
             var boxes = new List<string>();
-            var closer = new System.Windows.Forms.Timer { Interval = 50 };
+            var closer = new Timer { Interval = 50 };
             closer.Tick += (s, e) =>
             {
-                foreach (var b in System.Linq.Enumerable.ToList(System.Linq.Enumerable.OfType<System.Windows.Forms.Form>(System.Windows.Forms.Application.OpenForms)))
+                foreach (var b in Application.OpenForms.OfType<Form>().ToList())
                     if (b.GetType().Name == "MessageBoxForm")
                     {
                         boxes.Add((string)b.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(b));
