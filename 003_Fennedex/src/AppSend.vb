@@ -67,8 +67,8 @@ Module AppSend
 
     ''' <summary>
     ''' Returns the public URL, or "" when IdClinic is empty or any step fails. Names are
-    ''' timestamped to the second, so uploads in the same second with the same extension share a
-    ''' name.
+    ''' timestamped to the second and carry a unique suffix, so uploads in the same second do not
+    ''' share a name.
     ''' </summary>
     Public Function SendFileToServer(ByVal file As String) As String
         Dim serverUrl As String = ""
@@ -80,7 +80,7 @@ Module AppSend
             End If
 
             Dim filePath As String = file
-            Dim fileName As String = "Document_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & Path.GetExtension(filePath)
+            Dim fileName As String = "Document_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & "_" & Guid.NewGuid().ToString("N") & Path.GetExtension(filePath)
 
             ' Create FTP request
             Dim request As FtpWebRequest = CType(WebRequest.Create("ftp://files.example/Upload/FENNEDEX/" & PublicVar.IdClinic & "/docs/" & fileName), FtpWebRequest)
