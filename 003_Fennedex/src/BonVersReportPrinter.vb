@@ -149,8 +149,8 @@ Public Class BonVersReportPrinter
         ' --- Lignes de soins ---
         Do While _rowIndex < _rows.Rows.Count
             Dim row As DataRow = _rows.Rows(_rowIndex)
-            ' A DBNull treatment makes CStr throw. Amounts go through FormatMontant instead.
-            Dim trait As String = CStr(row(1))
+            ' A DBNull treatment prints as empty text. Amounts go through FormatMontant.
+            Dim trait As String = Convert.ToString(row(1))
             ' This is the treatment's height when wrapped to its column. A row takes at least 14
             ' units plus 4 of spacing.
             Dim nbLines As SizeF = g.MeasureString(trait, fntSmall, CInt(colW_Traitement))
@@ -162,6 +162,7 @@ Public Class BonVersReportPrinter
                 ' the separator and note. _rowIndex is not advanced, so that row opens the next
                 ' page.
                 e.HasMorePages = True
+                DisposeAll(fntTitre, fntNormal, fntHeader, fntSmall, fntNote)
                 Return
             End If
 
@@ -182,6 +183,7 @@ Public Class BonVersReportPrinter
 
         ' Reached only after all rows are drawn, so the note appears on the last page only.
         e.HasMorePages = False
+        DisposeAll(fntTitre, fntNormal, fntHeader, fntSmall, fntNote)
     End Sub
 
     ' ==================================================================
@@ -232,15 +234,17 @@ Public Class BonVersReportPrinter
         ' Pour chaque soin : description sur 1-2 lignes, puis "Total: xx / Versé: xx / Reste: xx"
         Do While _rowIndex < _rows.Rows.Count
             Dim row As DataRow = _rows.Rows(_rowIndex)
-            Dim desc As String = CStr(row(1))
+            Dim desc As String = Convert.ToString(row(1))
             Dim szDesc As SizeF = g.MeasureString(desc, fntNormal, CInt(pageW))
 
             ' Vérif saut de page
-            Dim lineH As Single = szDesc.Height + 22
-            ' Tests the description height plus a fixed 22. A row that fails the test opens the
+            Dim lineH As Single = szDesc.Height + 33
+            ' Tests the description height plus the 33 units of amounts and separator, and for the
+            ' last row the 30 units of the note. A row that fails the test opens the
             ' next page with the same _rowIndex.
-            If y + lineH > PageB.Bottom Then
+            If y + lineH + If(_rowIndex = _rows.Rows.Count - 1, 30, 0) > PageB.Bottom Then
                 e.HasMorePages = True
+                DisposeAll(fntTitre, fntBold, fntNormal, fntSmall, centre)
                 Return
             End If
 
@@ -266,6 +270,13 @@ Public Class BonVersReportPrinter
         ' Set only after the last row, so the centered note, clipped to a 24-unit box, prints
         ' once.
         e.HasMorePages = False
+        DisposeAll(fntTitre, fntBold, fntNormal, fntSmall, centre)
+    End Sub
+
+    Private Sub DisposeAll(ParamArray items() As IDisposable)
+        For Each item As IDisposable In items
+            item.Dispose()
+        Next
     End Sub
 
     ' ==================================================================
