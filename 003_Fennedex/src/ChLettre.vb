@@ -52,7 +52,7 @@ Module ChLettre
             ' For 42, "Quarante-" is followed by " Deux", and this joins them into
             ' "Quarante-Deux".
             chaine = Replace(Expression:=chaine, Find:="- ", Replacement:="-")
-            NBLT = chaine
+            NBLT = Trim(chaine)
         End If
     End Function
     ' Fonction de décomposition
@@ -94,6 +94,8 @@ Module ChLettre
                 chaine = chaine & " " & chiffre(Convert.ToInt16(Nombre))
             End If
             ' "Mille" takes no "s" and no "Un" before it, so 1000 gives " Mille".
+            chaine = RTrim(chaine)
+            If chaine.EndsWith("Cents") Then chaine = chaine.Substring(0, chaine.Length - 1)
             chaine = chaine & " Mille"
             Call Decompose((unite))
             ' Pour les centaines
