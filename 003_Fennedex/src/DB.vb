@@ -68,6 +68,7 @@ Module DB
                 End Try
 
                 Dim distantBackupPath As String = "\\" & serverName & "\Fennedex\G5.bak"
+                Dim remoteBackupOk As Boolean = False
 
                 Try
                     ' The TO DISK path is opened by the SQL Server service on the server, so the
@@ -85,13 +86,14 @@ Module DB
                             ' Zero means no command timeout, so a large database is never cut off.
                             cmd2.CommandTimeout = 0
                             Await cmd2.ExecuteNonQueryAsync()
+                            remoteBackupOk = True
                         End Using
                     End Using
                 Catch
                 End Try
 
                 Try
-                    If File.Exists(distantBackupPath) Then
+                    If remoteBackupOk AndAlso File.Exists(distantBackupPath) Then
                         File.Copy(distantBackupPath, targetBakPath, True)
                         If File.Exists(targetBakPath) Then
                             Try
@@ -188,17 +190,9 @@ Module DB
                 End If
             End Try
 
-            ' On tente quand même de faire la sauvegarde datée si G5.bak a réussi
-            Dim backupExists As Boolean = File.Exists(targetBakPath)
-            ' A G5.bak left from an earlier run also makes this return True, even if every attempt
-            ' above failed.
-            If backupExists Then
-                Try
-                    Await ExecuteBackupDatedAsync()
-                Catch
-                End Try
-            End If
-            Return backupExists
+            ' Every attempt that produced a backup has already returned, so a G5.bak still present
+            ' here is from an earlier run and is not reported as a success.
+            Return False
 
         Catch exCancel As OperationCanceledException
             ' A cancellation returns False without a message.
@@ -238,10 +232,10 @@ Module DB
                 PublicVar.ConnecterServeurSMB(serverName)
 
                 Dim smbUser As String = If(String.IsNullOrWhiteSpace(PublicVar.ServerUser), "gdent", PublicVar.ServerUser.Trim())
-                Dim smbPwd As String = If(String.IsNullOrWhiteSpace(PublicVar.ServerPwd), "<SMB_DEFAULT_PASSWORD>", PublicVar.ServerPwd.Trim())
+                Dim smbPwd As String = If(String.IsNullOrWhiteSpace(PublicVar.ServerPwd), "", PublicVar.ServerPwd.Trim())
 
-                ' Mounts the dated share with the stored or default credentials for this session
-                ' only. The exit code is not checked, and the wait is at most one second.
+                ' Mounts the dated share with the stored credentials for this session only; a blank
+                ' password is sent empty. The exit code is not checked, and the wait is at most one second.
                 Using mountProc As Process = Process.Start(New ProcessStartInfo With {
                     .FileName = "net.exe",
                     .Arguments = String.Format("use {0} {1} /user:{2} /persistent:no", QuoteArgument("\\" & serverName & "\DATAIWANSAVE"), QuoteArgument(smbPwd), QuoteArgument(smbUser)),
