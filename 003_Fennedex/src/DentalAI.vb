@@ -25,7 +25,6 @@ Public Class DentalAI
                 client.Timeout = TimeSpan.FromSeconds(120)
                 Dim response As HttpResponseMessage = Await client.PostAsync(url, content)
                 Dim responseContent As String = Await response.Content.ReadAsStringAsync()
-                Clipboard.SetText(responseContent)
                 Dim result As JObject = JObject.Parse(responseContent)
 
                 If result("success").Value(Of Boolean)() Then
@@ -74,7 +73,7 @@ Public Class DentalAI
         Catch ex As System.IO.FileNotFoundException
             Throw New Exception("Image introuvable : " & RadioToAI)
         Catch ex As Exception
-            Throw New Exception(ex.Message)
+            Throw New Exception(ex.Message, ex)
         End Try
     End Function
 
