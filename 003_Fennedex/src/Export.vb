@@ -16,12 +16,14 @@ Module Export
 
                     ' Parcours les lignes et colonnes de ton contrôle C1.
                     For row As Integer = 0 To Flex.Rows - 1
+                        Dim excelCol As Integer = 1
                         For col As Integer = 0 To Flex.Cols - 1
                             ' On ne prend que les colonnes visibles par l'utilisateur
                             If Not Flex.ColHidden(col) Then
                                 ' Excel cells are 1-based while grid indices start at 0. Values
                                 ' are written as the displayed text.
-                                ws.Cells(row + 1, col + 1).Value = Flex.TextMatrix(row, col)
+                                ws.Cells(row + 1, excelCol).Value = Flex.TextMatrix(row, col)
+                                excelCol += 1
                             End If
                         Next
                     Next

@@ -117,7 +117,7 @@ Public Class HistoTests
         Assert.Equal({"1", Format(20000, "#,##")}, {F.TxtCdr4.Text, F.TxtCdr5.Text})
     End Sub
 
-    ' Export.ExportToExcel asks for the file (answered here) and writes the visible cells of the grid.
+    ' Export.ExportToExcel asks for the file (answered here) and writes the visible cells of the grid, packed to the left.
     <Fact> Sub H4_XlsxHoldsTheGridsRows()
         Dim d As New Date(2033, 6, 6)
         Patient("H4 " & Tag, "", d, 1, "H Couronne", 1000)
@@ -139,11 +139,11 @@ Public Class HistoTests
         F.CmdImpExp.PerformClick()
         Using x As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
             Dim ws = x.Workbook.Worksheets(1)
-            Assert.Equal("Patient", ws.Cells(1, 3).Text)
-            Assert.Equal("H4 " & Tag, ws.Cells(2, 3).Text)
-            Assert.Equal(F.FlexCRD.TextMatrix(1, 7), ws.Cells(2, 8).Text)
-            Assert.Equal("", ws.Cells(2, 1).Text)
-            Assert.Equal("", ws.Cells(3, 3).Text)
+            Assert.Equal("Patient", ws.Cells(1, 2).Text)
+            Assert.Equal("H4 " & Tag, ws.Cells(2, 2).Text)
+            Assert.Equal(F.FlexCRD.TextMatrix(1, 7), ws.Cells(2, 7).Text)
+            Assert.Equal(F.FlexCRD.TextMatrix(1, 1), ws.Cells(2, 1).Text)
+            Assert.Equal("", ws.Cells(3, 2).Text)
         End Using
     End Sub
 
