@@ -273,7 +273,7 @@ Partial Public Class FrmCaisse
             ' The SELECT * below therefore reads only these rows. The left joins keep a care row
             ' even with no CoutVersReste or Patient match, leaving Total, Reste or the name empty.
             SsqlDelete = "
-                                DELETE FROM BonVers;
+                                DELETE FROM BonVers WITH (TABLOCKX);
                                 INSERT INTO BonVers
                                 SELECT 
                                     CONCAT(Patient.patient, ' - ', Patient.code),
@@ -291,19 +291,20 @@ Partial Public Class FrmCaisse
                                   AND Soins.dates = @Date
                                   AND Soins.del = 0"
 
+            Dim dt As New DataTable()
             Using cnn As New SqlConnection(PublicVar.DataSRC)
                 cnn.Open()
-                Using cmdInsert As New SqlCommand(SsqlDelete, cnn)
-                    cmdInsert.Parameters.AddWithValue("@CodeP", CodeP)
-                    cmdInsert.Parameters.AddWithValue("@Date", FD.ToString(PublicVar.FDT))
-                    cmdInsert.ExecuteNonQuery()
-                End Using
-            End Using
-
-            Dim dt As New DataTable()
-            Using cn As New SqlConnection(PublicVar.DataSRC)
-                Using da As New SqlDataAdapter("SELECT * FROM BonVers", cn)
-                    da.Fill(dt)
+                Using tr As SqlTransaction = cnn.BeginTransaction()
+                    Using cmdInsert As New SqlCommand(SsqlDelete, cnn, tr)
+                        cmdInsert.Parameters.AddWithValue("@CodeP", CodeP)
+                        cmdInsert.Parameters.AddWithValue("@Date", FD.ToString(PublicVar.FDT))
+                        cmdInsert.ExecuteNonQuery()
+                    End Using
+                    Using da As New SqlDataAdapter("SELECT * FROM BonVers", cnn)
+                        da.SelectCommand.Transaction = tr
+                        da.Fill(dt)
+                    End Using
+                    tr.Commit()
                 End Using
             End Using
 
