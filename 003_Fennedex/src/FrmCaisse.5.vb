@@ -589,6 +589,9 @@ Partial Public Class FrmCaisse
         ' 100-wide page number. Long texts are clipped at those edges.
         g.DrawString(footerCenter, fontFooter, bGray, New RectangleF(marginLeft + 270, footerY, marginRight - marginLeft - 370, 16), sfC)
         g.DrawString(footerRight, fontFooter, bGray, New RectangleF(marginRight - 100, footerY, 100, 16), sfR)
+        sfR.Dispose()
+        sfL.Dispose()
+        sfC.Dispose()
     End Sub
 
 End Class
