@@ -227,7 +227,7 @@ Partial Public Class FrmCaisse
             Dim Rep As MsgBoxResult = MsgBox("Voulez vous supprimer cet enregistrement ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
             Dim SoinNum As String = FlexCaisse.TextMatrix(FlexCaisse.Row, 0)
             If ExistSuit(SoinNum) Then
-                MsgBox("Ce soin contient un ou plusieurs suites de soins, impossible de supprimer ce soins sans supprimer les suites.", vbObjectError)
+                MsgBox("Ce soin contient un ou plusieurs suites de soins, impossible de supprimer ce soins sans supprimer les suites.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
             If Rep = MsgBoxResult.No Then Exit Sub
