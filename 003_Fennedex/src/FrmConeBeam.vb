@@ -504,7 +504,7 @@ Public Class FrmConeBeam
     End Sub
 
     Private Sub MajLut()
-        If vol Is Nothing Then Return
+        If vol3 Is Nothing Then Return
         Dim amp As Integer = Math.Max(1, vMax - vMin)
         Dim niveau As Double = vMin + tbNiveau.Value / 1000.0 * amp
         ' Width is at least 1 so the division below never hits zero when the contrast bar is at 0.
