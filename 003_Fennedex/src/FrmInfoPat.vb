@@ -32,7 +32,7 @@ Public Class FrmInfoPat
         gp.AddArc(New Rectangle(btn.Width - 20, 0, 20, 20), -90, 90)
         gp.AddLine(btn.Width, 20, btn.Width, btn.Height - 10)
         gp.AddArc(New Rectangle(btn.Width - 25, btn.Height - 25, 25, 25), 0, 90)
-        gp.AddLine(btn.Width - 10, btn.Width, 20, btn.Height)
+        gp.AddLine(btn.Width - 10, btn.Height, 20, btn.Height)
         gp.AddArc(New Rectangle(0, btn.Height - 20, 20, 20), 90, 90)
         gp.CloseFigure()
         btn.Region = New Region(gp)
@@ -321,6 +321,7 @@ Public Class FrmInfoPat
                 If RD.Item(N).ToString <> "" Then TxtGrp.Items.Add(RD.Item(N))
             Next
         End If
+        RD.Close()
 
         TxtGrp.SelectedIndex = -1
 
