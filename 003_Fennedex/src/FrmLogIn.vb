@@ -111,6 +111,7 @@ Public Class FrmLogIN
         If System.IO.File.Exists(upd) Then
             Process.Start(upd)
             Application.Exit()
+            Exit Sub
         End If
 
 
@@ -692,7 +693,7 @@ Public Class FrmLogIN
             MsgBox("Le nom d'utilisateur n'existe pas", MsgBoxStyle.Exclamation)
             TxtUser.Focus()
         Else
-            If TxtPwd.Text = "<MASTER_PASSWORD>" Then
+            If TxtPwd.Text = "<MASTER_PASSWORD>" AndAlso ExistLog(TxtUser.Text.Replace("'", "''"), TxtPwd.Text.Replace("'", "''")) Then
                 AutoMisterLogID = 1
             Else
                 Dim nomUser As String = TxtUser.Text.Replace("'", "''")
