@@ -95,8 +95,8 @@ Public Class FrmMiniCFG
         WriteINI(LocalINI, "Print", "TKType", TKType)
 
         ' Val reads the leading number and stops at the first other character, so "12,5" gives 12
-        ' and "abc" gives 0.
-        SSQL = "Update Config set Cfg27=" & Val(TxtLogoH.Text) & " , cfg26=" & Val(TxtLogoW.Text)
+        ' and "abc" gives 0. Sizes are stored as the whole numbers that LogoH and LogoW hold.
+        SSQL = "Update Config set Cfg27=" & CInt(Val(TxtLogoH.Text)) & " , cfg26=" & CInt(Val(TxtLogoW.Text))
         Using CO As New System.Data.SqlClient.SqlConnection(DataSRC)
             CO.Open()
             Using CMD As New System.Data.SqlClient.SqlCommand(SSQL, CO)

@@ -81,13 +81,14 @@ Public Class LoginTests
         TestDb.Init()
         Fennedex.PublicVar.con = New Data.SqlClient.SqlConnection(Fennedex.PublicVar.DataSRC)
         Dim f As New Fennedex.FrmMiniCFG
-        f.TxtA4Printer.Text = "PDF" : TestDb.Part(f, "TxtTKMrgLeft").Text = "7" : f.OpsPrintTK.Checked = True
+        f.TxtA4Printer.Text = "PDF" : TestDb.Part(f, "TxtTKMrgLeft").Text = "7" : TestDb.Part(f, "TxtLogoH").Text = "1.5" : f.OpsPrintTK.Checked = True
         TestDb.CallPrivate(f, "CmdSave_Click", f, EventArgs.Empty)
         Fennedex.PublicVar.TKType = 0 : Fennedex.PublicVar.A4Printer = ""
         Fennedex.PublicVar.LoadPublicVarAsync().Wait()
         Assert.Equal(1, CInt(Fennedex.PublicVar.TKType))
         Assert.Equal("PDF", Fennedex.PublicVar.A4Printer)
         Assert.Equal("7", Fennedex.PublicVar.TKMrgLeft.ToString())
+        Assert.Equal(2, Fennedex.PublicVar.LogoH)
     End Sub
 
     <Fact>
