@@ -80,10 +80,10 @@ Public Class JournalReportPrinter
         Dim bounds = e.MarginBounds
         Dim y As Single = bounds.Top
 
-        Dim fontTitle As New Font("Arial", 13, FontStyle.Bold)
-        Dim fontNormal As New Font("Arial", 9, FontStyle.Regular)
-        Dim fontHeader As New Font("Arial", 8, FontStyle.Bold)
-        Dim fontRow As New Font("Arial", 8, FontStyle.Regular)
+        Using fontTitle As New Font("Arial", 13, FontStyle.Bold),
+              fontNormal As New Font("Arial", 9, FontStyle.Regular),
+              fontHeader As New Font("Arial", 8, FontStyle.Bold),
+              fontRow As New Font("Arial", 8, FontStyle.Regular)
 
         ' Titre + infos en-tête uniquement sur la première page
         If _rowIndex = 0 Then
@@ -118,7 +118,7 @@ Public Class JournalReportPrinter
         ' Lignes
         While _rowIndex < _rows.Rows.Count
             Dim r = _rows.Rows(_rowIndex)
-            Dim traitement As String = CStr(r(3))
+            Dim traitement As String = Convert.ToString(r(3))
 
             ' On mesure la hauteur nécessaire
             Dim sizeTrt As SizeF = g.MeasureString(traitement, fontRow, CInt(width * 0.27F))
@@ -134,12 +134,12 @@ Public Class JournalReportPrinter
             End If
 
             g.DrawString(CStr(r(0)), fontRow, Brushes.Black, colDate, y)
-            g.DrawString(CStr(r(1)), fontRow, Brushes.Black, colMed, y)
-            g.DrawString(CStr(r(2)), fontRow, Brushes.Black, colType, y)
+            g.DrawString(Convert.ToString(r(1)), fontRow, Brushes.Black, colMed, y)
+            g.DrawString(Convert.ToString(r(2)), fontRow, Brushes.Black, colType, y)
             g.DrawString(traitement, fontRow, Brushes.Black, New RectangleF(colTrt, y, width * 0.27F, sizeTrt.Height))
-            g.DrawString(CStr(r(4)), fontRow, Brushes.Black, colQte, y)
+            g.DrawString(Convert.ToString(r(4)), fontRow, Brushes.Black, colQte, y)
             g.DrawString(FormatMontant(r(5)), fontRow, Brushes.Black, colTotal, y)
-            g.DrawString(CStr(r(6)), fontRow, Brushes.Black, colAgent, y)
+            g.DrawString(Convert.ToString(r(6)), fontRow, Brushes.Black, colAgent, y)
 
             ' Adds 3 units of spacing below each row.
             y += lineHeight + 3
@@ -148,6 +148,7 @@ Public Class JournalReportPrinter
 
         ' Plus de lignes → fin
         e.HasMorePages = False
+        End Using
     End Sub
 
 
