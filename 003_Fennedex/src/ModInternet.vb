@@ -60,16 +60,16 @@ Module ModInternet
         Try
             Using connection As New MySqlConnection(PublicVar.MySQLSRC)
                 connection.Open()
-                ' Every existing row of this clinic is removed before the reload, so each run
-                ' replaces the uploaded figures instead of adding to them.
-                Dim deleteSql As String = "DELETE FROM Cash WHERE num_clinic=@clinic"
-                Using deleteCmd As New MySqlCommand(deleteSql, connection)
-                    ' Val yields 0 when IdClinic does not start with a number.
-                    deleteCmd.Parameters.AddWithValue("@clinic", Val(PublicVar.IdClinic))
-                    deleteCmd.ExecuteNonQuery()
-                End Using
                 ' 1. Commencer (forcer) la transaction
                 Using transaction = connection.BeginTransaction()
+                    ' Every existing row of this clinic is removed before the reload, so each run
+                    ' replaces the uploaded figures instead of adding to them.
+                    Dim deleteSql As String = "DELETE FROM Cash WHERE num_clinic=@clinic"
+                    Using deleteCmd As New MySqlCommand(deleteSql, connection, transaction)
+                        ' Val yields 0 when IdClinic does not start with a number.
+                        deleteCmd.Parameters.AddWithValue("@clinic", Val(PublicVar.IdClinic))
+                        deleteCmd.ExecuteNonQuery()
+                    End Using
 
 
                     ' 2. Préparer la requête INSERT dans la transaction
@@ -98,8 +98,8 @@ Module ModInternet
                             command.ExecuteNonQuery()
                         Next
                     End Using
-                    ' The inserts become visible only here. An exception before Commit leaves the
-                    ' Using to dispose the transaction, which rolls the inserts back.
+                    ' The delete and inserts become visible only here. An exception before Commit leaves the
+                    ' Using to dispose the transaction, which rolls them back.
                     transaction.Commit()
                 End Using
             End Using
