@@ -127,7 +127,7 @@ Module Module1
         graphic_path.AddArc(New Rectangle(btn.Width - 10, 0, 10, 10), -90, 90)
         graphic_path.AddLine(btn.Width, 20, btn.Width, btn.Height - 10)
         graphic_path.AddArc(New Rectangle(btn.Width - 15, btn.Height - 15, 15, 15), 0, 90)
-        graphic_path.AddLine(btn.Width - 10, btn.Width, 10, btn.Height)
+        graphic_path.AddLine(btn.Width - 10, btn.Height, 10, btn.Height)
         graphic_path.AddArc(New Rectangle(0, btn.Height - 10, 10, 10), 90, 90)
         graphic_path.CloseFigure()
         btn.Region = New Region(graphic_path)
@@ -156,7 +156,7 @@ Module Module1
         Dim wdApp As Object
         Dim wdDoc As Object
         wdApp = New Microsoft.Office.Interop.Word.Application
-        wdDoc = New Microsoft.Office.Interop.Word.Document
+        wdDoc = Nothing
         Try
             wdDoc = wdApp.Documents.Open(filename)
             Dim strPDF As String
@@ -661,7 +661,7 @@ EndI:
         SSQL = "Select dates, concat(trt , ' ', step) , med from soins
                 where codep=" & Val(Pat) & " and dent like '%' + @p0 + '%' and del=0 Order by dates "
         ConnParam(DataSRC, SSQL, TexteParam(dent))
-        HistoDent = ""
+        If RD.HasRows Then HistoDent = ""
         While RD.Read
             HistoDent &= RD(0) & vbCrLf & RD(1).ToString & vbTab & RD(2).ToString
             HistoDent &= vbCrLf
@@ -864,7 +864,7 @@ EndI:
             End If
 
             ' Replace parameter name with value
-            sql = sql.Replace(param.ParameterName, value)
+            sql = System.Text.RegularExpressions.Regex.Replace(sql, System.Text.RegularExpressions.Regex.Escape(param.ParameterName) & "\b", Function(m) value)
         Next
 
         Return sql
@@ -909,7 +909,7 @@ EndI:
             End If
 
             ' Replace parameter name with actual value
-            sql = sql.Replace(param.ParameterName, value)
+            sql = System.Text.RegularExpressions.Regex.Replace(sql, System.Text.RegularExpressions.Regex.Escape(param.ParameterName) & "\b", Function(m) value)
         Next
 
         Return sql
@@ -983,7 +983,7 @@ EndI:
                 cmd.Parameters.AddWithValue("@CP", CP)
                 cmd.Parameters.AddWithValue("@Dates", Dt)
                 cmd.Parameters.AddWithValue("@Tp", Tp)
-                cmd.Parameters.AddWithValue("@Trt", Rep(Soin))
+                cmd.Parameters.AddWithValue("@Trt", Trim(Soin))
                 cmd.Parameters.AddWithValue("@Cout", SoinCout(Soin, pat))
                 cmd.Parameters.AddWithValue("@Vers", Vers)
                 cmd.Parameters.AddWithValue("@Med", Med)

@@ -37,20 +37,20 @@ Public Class FormsTests
 
     <Fact>
     Sub P2_RecordActTakesTariffPrice()
-        TestDb.Q("DELETE FROM ListSoin WHERE soin = 'Panoramique P2'; INSERT INTO ListSoin (soin, types, tarif0) VALUES ('Panoramique P2', 4, 800)")
+        TestDb.Q("DELETE FROM ListSoin WHERE soin = 'Panoramique d''arcade P2'; INSERT INTO ListSoin (soin, types, tarif0) VALUES ('Panoramique d''arcade P2', 4, 800)")
         Dim P = NewPat("P2 FORMS Pat")
         Dim F = OpenPat(P)
         F.TxtActType.SelectedIndex = 4
-        F.TxtActSoin.SelectedItem = "Panoramique P2"
+        F.TxtActSoin.SelectedItem = "Panoramique d'arcade P2"
         If Not F.TxtActMed.Items.Contains(Med) Then F.TxtActMed.Items.Add(Med)
         F.TxtActMed.SelectedItem = Med
         F.TxtActVers.Text = "500"
         TestDb.CallPrivate(F, "CmdAddAct_Click", F, EventArgs.Empty)
-        Assert.Equal("4|Panoramique P2|800|500|DR FORMS", TestDb.Q("SELECT typess + '|' + trt + '|' + CAST(cout AS varchar) + '|' + CAST(vers AS varchar) + '|' + med FROM Soins WHERE codep = @p0", P))
+        Assert.Equal("4|Panoramique d'arcade P2|800|500|DR FORMS", TestDb.Q("SELECT typess + '|' + trt + '|' + CAST(cout AS varchar) + '|' + CAST(vers AS varchar) + '|' + med FROM Soins WHERE codep = @p0", P))
         Assert.Equal("300", F.FlexPat.TextMatrix(1, 8))
         ' The file of a patient of another group shows that group's tariff.
         F.NPAT = NewPat("P2 FORMS Grp3")
-        TestDb.Q("DELETE FROM Conv; INSERT INTO Conv (ST3) VALUES ('P2 GRP'); UPDATE ListSoin SET tarif3 = 600 WHERE soin = 'Panoramique P2'; UPDATE Patient SET groupe = 'P2 GRP' WHERE code = @p0", F.NPAT)
+        TestDb.Q("DELETE FROM Conv; INSERT INTO Conv (ST3) VALUES ('P2 GRP'); UPDATE ListSoin SET tarif3 = 600 WHERE soin = 'Panoramique d''arcade P2'; UPDATE Patient SET groupe = 'P2 GRP' WHERE code = @p0", F.NPAT)
         F.LoadDosPat()
         Assert.Equal("600", F.LblActCout.Text)
     End Sub
