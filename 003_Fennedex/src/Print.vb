@@ -1,3 +1,4 @@
+Imports System.Drawing.Drawing2D
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 Imports System.IO
@@ -27,7 +28,9 @@ Public Module Print
     ''' </summary>
     Public Function DessinerEnteteA5(ByVal g As Graphics, ByVal zone As Rectangle, ByVal NomMedecinOuClinique As String, ByVal DetailCabinet As String, Optional ByVal AfficherLogo As Boolean = True) As Integer
         ' --- Configuration Adaptée pour A5 ---
-        Dim LogoH As Single = 1.574803149606299F * g.DpiY ' Hauteur max du logo en pixels (ratio gardé par .NET)
+        Dim ptsLogo() As PointF = {New PointF(0, 0), New PointF(0, 1.574803149606299F * g.DpiY)}
+        g.TransformPoints(CoordinateSpace.Page, CoordinateSpace.Device, ptsLogo)
+        Dim LogoH As Single = ptsLogo(1).Y - ptsLogo(0).Y ' Hauteur max du logo en unités de page (ratio gardé par .NET)
         Dim Marge As Single = 10      ' Marge interne de la zone d'en-tête
 
         Dim x As Single = zone.Left + Marge
