@@ -418,12 +418,13 @@ Public Class PrintHistoMed
                                    ByVal pageNum As Integer)
         Dim fy As Single = ph - 45
         g.DrawLine(penLine, ml, fy, pw - ml, fy)
-        Dim fmtC As New StringFormat() With {.Alignment = StringAlignment.Center}
-        Dim fmtR As New StringFormat() With {.Alignment = StringAlignment.Far}
+        Using fmtC As New StringFormat() With {.Alignment = StringAlignment.Center},
+              fmtR As New StringFormat() With {.Alignment = StringAlignment.Far}
         If Not String.IsNullOrEmpty(PublicVar.Foot) Then
             g.DrawString(PublicVar.Foot, fFoot, bGray, New RectangleF(ml, fy + 4, cw, 18), fmtC)
         End If
         g.DrawString("Page " & pageNum.ToString(), fFoot, bGray, New RectangleF(ml, fy + 22, cw, 14), fmtR)
+        End Using
     End Sub
 
     ''' <summary>
