@@ -365,10 +365,10 @@ Partial Module PublicVar
                 Return True
             End If
 
-            ' Blank or whitespace settings fall back to fixed defaults, and configured values are
-            ' trimmed.
+            ' A blank or whitespace user falls back to a fixed default, a blank password is sent
+            ' empty, and configured values are trimmed.
             Dim user = If(String.IsNullOrWhiteSpace(ServerUser), "gdent", ServerUser.Trim())
-            Dim pwd = If(String.IsNullOrWhiteSpace(ServerPwd), "CHANGE_ME_PASSWORD", ServerPwd.Trim())
+            Dim pwd = If(String.IsNullOrWhiteSpace(ServerPwd), "", ServerPwd.Trim())
 
             Dim nr As New NETRESOURCE
             ' dwType 1 is a disk resource.
