@@ -147,7 +147,9 @@ Partial Module PublicVar
         If File.Exists(logoServeurPath) Then
             ' The bytes are read fully first, so the file on the share is not held open.
             Using ms As New MemoryStream(File.ReadAllBytes(logoServeurPath))
-                ImgLogo = Image.FromStream(ms)
+                Using img As Image = Image.FromStream(ms)
+                    ImgLogo = New Bitmap(img)
+                End Using
             End Using
         Else
             ImgLogo = New Bitmap(200, 200)
