@@ -21,8 +21,8 @@ Partial Module PublicVar
     Public DataSRC As String = GetLocalDbConnectionString()
     Public AvertissementLicenceAffiche As Boolean = False
     Public MySQLSRC As String = "Server=db.example;Port=3306;Database=g5db;User ID=<USER>; Password=<PASSWORD>; " &
-                                " default command timeout=999;SslMode=none"
-    Public MySQLSRC2 As String = "Server=db.example;Port=3306;Database=g5db;User ID=<USER>;Password=<PASSWORD>;Default Command Timeout=999;SslMode=Disabled;"
+                                " default command timeout=999;SslMode=Preferred"
+    Public MySQLSRC2 As String = "Server=db.example;Port=3306;Database=g5db;User ID=<USER>;Password=<PASSWORD>;Default Command Timeout=999;SslMode=Preferred;"
     Public DataSRCAc As Object
     Public SSQL As Object
     Public RD As SqlDataReader
@@ -544,7 +544,7 @@ Partial Module PublicVar
     End Sub
     ''' <summary>
     ''' Corrige les ACL du dossier parent du .mdf via icacls.
-    ''' Donne un controle total au groupe "Everyone" (*S-1-1-0) de maniere
+    ''' Donne un controle total a l'utilisateur courant (par son SID) de maniere
     ''' recursive (/T), ce qui permet a SQL Server LocalDB de creer un
     ''' fichier .ldf de log sans erreur 5120.
     ''' </summary>
@@ -553,7 +553,7 @@ Partial Module PublicVar
             Dim dataDir As String = Path.GetDirectoryName(mdfPath)
             If Directory.Exists(dataDir) Then
                 Dim psi As New ProcessStartInfo("icacls.exe",
-                    """" & dataDir & """ /grant *S-1-1-0:(OI)(CI)F /T /Q")
+                    """" & dataDir & """ /grant *" & System.Security.Principal.WindowsIdentity.GetCurrent().User.Value & ":(OI)(CI)F /T /Q")
                 psi.CreateNoWindow = True
                 psi.UseShellExecute = False
                 psi.WindowStyle = ProcessWindowStyle.Hidden
@@ -592,8 +592,9 @@ Partial Module PublicVar
                 ' ReadToEnd blocks until the child closes its output, so timeoutMs does not cap
                 ' the total wait; a command that never exits stalls here before WaitForExit is
                 ' reached.
+                Dim errTache = p.StandardError.ReadToEndAsync()
                 Dim sortieStd As String = p.StandardOutput.ReadToEnd()
-                Dim sortieErr As String = p.StandardError.ReadToEnd()
+                Dim sortieErr As String = errTache.Result
                 p.WaitForExit(timeoutMs)
                 ' Example: stdout "ok" and stderr "warn" give "ok", a line break, and then
                 ' "[STDERR: warn]". Blank output on both streams gives "(Aucune réponse)".
