@@ -4,7 +4,7 @@ Imports QRCoder
 Module QR
     ''' <summary>
     ''' The arguments are untyped, so Nothing is joined as an empty string. Each call overwrites
-    ''' qr.png in the startup folder, and any failure is silently ignored.
+    ''' qr.png in the startup folder, and any failure is passed on to the caller.
     ''' </summary>
     Sub QROrdo(N, Pat, User)
         'Génération du QR Code et sauvegarde dans un fichier image
@@ -13,11 +13,7 @@ Module QR
         ' Chemin où vous souhaitez sauvegarder le QR code
         Dim qrCodeContent As String = "N° " & N & vbNewLine & "Patient : " & Pat & vbNewLine & "User : " & User
 
-        Try
-            GenerateQR(VarPath, qrCodeContent)
-            Exit Sub
-        Catch ex As Exception
-        End Try
+        GenerateQR(VarPath, qrCodeContent)
     End Sub
     Private Sub GenerateQR(ByVal filePath As String, ByVal content As String)
         Dim qrGenerator As New QRCoder.QRCodeGenerator()
