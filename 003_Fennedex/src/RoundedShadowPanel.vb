@@ -123,6 +123,11 @@ Public Class RoundedShadowPanel
         If radius > rect.Width \ 2 Then radius = rect.Width \ 2
         If radius > rect.Height \ 2 Then radius = rect.Height \ 2
 
+        If radius <= 0 Then
+            path.AddRectangle(rect)
+            Return path
+        End If
+
         path.AddArc(rect.X, rect.Y, radius, radius, 180, 90) ' haut gauche
         path.AddArc(rect.X + rect.Width - radius, rect.Y, radius, radius, 270, 90) ' haut droit
         path.AddArc(rect.X + rect.Width - radius, rect.Y + rect.Height - radius, radius, radius, 0, 90) ' bas droit
