@@ -50,12 +50,13 @@ Public Class RoundedTextBox
         MyBase.OnPaint(e)
 
         Dim rect As Rectangle = New Rectangle(0, 0, Me.Width - 1, Me.Height - 1)
-        Dim path As GraphicsPath = GetRoundedPath(rect, _borderRadius)
+        Using path As GraphicsPath = GetRoundedPath(rect, _borderRadius)
 
-        e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
-        Using pen As New Pen(_borderColor, _borderSize)
-            e.Graphics.DrawPath(pen, path)
+            Using pen As New Pen(_borderColor, _borderSize)
+                e.Graphics.DrawPath(pen, path)
+            End Using
         End Using
     End Sub
 
