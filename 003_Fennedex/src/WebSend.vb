@@ -141,8 +141,8 @@ Public Module WebSend
             Conn(PublicVar.DataSRC.ToString, PublicVar.SSQL.ToString)
             ' An unknown number writes "No records" to the label and sends nothing.
             If PublicVar.RD IsNot Nothing AndAlso PublicVar.RD.Read Then
-                ' Date and time are read without null checks; a null throws, the Catch swallows
-                ' it, and nothing is sent.
+                ' Date and time are read without null checks; a null throws, the Catch passes
+                ' it on to the caller, and nothing is sent.
                 t = PublicVar.RD.GetDateTime(0)
                 h = PublicVar.RD.GetTimeSpan(1)
                 webName = If(PublicVar.RD.IsDBNull(2), "", PublicVar.RD(2).ToString)
@@ -183,6 +183,7 @@ Public Module WebSend
             End Using
             PublicVar.con.Close()
         Catch ex As Exception : PublicVar.con.Close()
+            Throw
         End Try
     End Function
 
@@ -466,7 +467,9 @@ Public Module WebSend
             ' A second request downloads the image bytes from the URL the service returned.
             Dim qrBytes As Byte() = Await client.GetByteArrayAsync(qrUrl)
             Using ms As New System.IO.MemoryStream(qrBytes)
-                picBox.Image = Image.FromStream(ms)
+                Using img As Image = Image.FromStream(ms)
+                    picBox.Image = New Bitmap(img)
+                End Using
             End Using
         End Using
     End Function
