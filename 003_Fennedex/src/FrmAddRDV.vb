@@ -648,9 +648,9 @@ Public Class FrmAddRDV
                     cmd.Parameters.AddWithValue("@DRDV", Format(DebRDV, FDT))
                     cmd.Parameters.AddWithValue("@MED", TxtMed.Text)
                     cmd.Parameters.AddWithValue("@CodeP", TxtNumPat.Text)
-                    cmd.Parameters.AddWithValue("@Patient", Rep(TxtNomPat.Text))
-                    cmd.Parameters.AddWithValue("@RDV", If(String.IsNullOrWhiteSpace(TxtRDV.text), "", Rep(TxtRDV.text)))
-                    cmd.Parameters.AddWithValue("@Obs", If(String.IsNullOrWhiteSpace(TxtNotes.text), "", Rep(TxtNotes.text)))
+                    cmd.Parameters.AddWithValue("@Patient", Trim(TxtNomPat.Text))
+                    cmd.Parameters.AddWithValue("@RDV", If(String.IsNullOrWhiteSpace(TxtRDV.text), "", Trim(TxtRDV.text)))
+                    cmd.Parameters.AddWithValue("@Obs", If(String.IsNullOrWhiteSpace(TxtNotes.text), "", Trim(TxtNotes.text)))
                     cmd.Parameters.AddWithValue("@HRDV", TxtH.Text)
                     ' Each history line records the user, the time and the status text chosen at
                     ' this save.

@@ -52,9 +52,9 @@ Public Class RdvInfoPatTests
         MyProject.Forms.FrmRDV.RDVNPat = P
         Dim A = OpenRdv(0, 21)
         MyProject.Forms.FrmRDV.RDVNPat = 0
-        A.TxtRDV.Text = "Détartrage"
+        A.TxtRDV.Text = "Détartrage d'urgence"
         Fire(A.CmdSave, "Click")
-        Assert.Equal("Détartrage|A2 PAT", Q("SELECT rdv + '|' + patient FROM Planning WHERE codep = @p0 AND drdv = '2030-01-07' AND nh = 21 AND med = @p1", P, Med))
+        Assert.Equal("Détartrage d'urgence|A2 PAT", Q("SELECT rdv + '|' + patient FROM Planning WHERE codep = @p0 AND drdv = '2030-01-07' AND nh = 21 AND med = @p1", P, Med))
     End Sub
 
     <Fact>
