@@ -96,11 +96,11 @@ Public Class BonVersReportPrinter
         Dim y As Single = PageB.Top
 
         ' Polices
-        Dim fntTitre As New Font("Arial", 10, FontStyle.Bold)
-        Dim fntNormal As New Font("Arial", 8, FontStyle.Bold)
-        Dim fntHeader As New Font("Arial", 8, FontStyle.Bold)
-        Dim fntSmall As New Font("Arial", 7, FontStyle.Regular)
-        Dim fntNote As New Font("Arial", 6, FontStyle.Italic)
+        Using fntTitre As New Font("Arial", 10, FontStyle.Bold),
+              fntNormal As New Font("Arial", 8, FontStyle.Bold),
+              fntHeader As New Font("Arial", 8, FontStyle.Bold),
+              fntSmall As New Font("Arial", 7, FontStyle.Regular),
+              fntNote As New Font("Arial", 6, FontStyle.Italic)
 
         ' --- Logo ---
         If System.IO.File.Exists(_logoPath) Then
@@ -162,7 +162,6 @@ Public Class BonVersReportPrinter
                 ' the separator and note. _rowIndex is not advanced, so that row opens the next
                 ' page.
                 e.HasMorePages = True
-                DisposeAll(fntTitre, fntNormal, fntHeader, fntSmall, fntNote)
                 Return
             End If
 
@@ -183,7 +182,7 @@ Public Class BonVersReportPrinter
 
         ' Reached only after all rows are drawn, so the note appears on the last page only.
         e.HasMorePages = False
-        DisposeAll(fntTitre, fntNormal, fntHeader, fntSmall, fntNote)
+        End Using
     End Sub
 
     ' ==================================================================
@@ -196,12 +195,12 @@ Public Class BonVersReportPrinter
         Dim pageW As Single = PageB.Width
 
         ' Polices
-        Dim fntTitre As New Font("Arial", 10, FontStyle.Bold)
-        Dim fntBold As New Font("Arial", 8, FontStyle.Bold)
-        Dim fntNormal As New Font("Arial", 8, FontStyle.Regular)
-        Dim fntSmall As New Font("Arial", 7, FontStyle.Regular)
+        Using fntTitre As New Font("Arial", 10, FontStyle.Bold),
+              fntBold As New Font("Arial", 8, FontStyle.Bold),
+              fntNormal As New Font("Arial", 8, FontStyle.Regular),
+              fntSmall As New Font("Arial", 7, FontStyle.Regular)
         ' Centré
-        Dim centre As New StringFormat() With {.Alignment = StringAlignment.Center}
+        Using centre As New StringFormat() With {.Alignment = StringAlignment.Center}
 
         ' --- Logo ---
         If System.IO.File.Exists(_logoPath) Then
@@ -244,7 +243,6 @@ Public Class BonVersReportPrinter
             ' next page with the same _rowIndex.
             If y + lineH + If(_rowIndex = _rows.Rows.Count - 1, 30, 0) > PageB.Bottom Then
                 e.HasMorePages = True
-                DisposeAll(fntTitre, fntBold, fntNormal, fntSmall, centre)
                 Return
             End If
 
@@ -270,13 +268,8 @@ Public Class BonVersReportPrinter
         ' Set only after the last row, so the centered note, clipped to a 24-unit box, prints
         ' once.
         e.HasMorePages = False
-        DisposeAll(fntTitre, fntBold, fntNormal, fntSmall, centre)
-    End Sub
-
-    Private Sub DisposeAll(ParamArray items() As IDisposable)
-        For Each item As IDisposable In items
-            item.Dispose()
-        Next
+        End Using
+        End Using
     End Sub
 
     ' ==================================================================
