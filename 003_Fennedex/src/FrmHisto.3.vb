@@ -186,7 +186,7 @@ Partial Public Class FrmHisto
                                 THEN Patient.patient + ' - ' + Patient.Groupe
                                 ELSE Patient.patient
                             END AS patient,
-                            (SELECT TOP 1 ISNULL(Soins.trt, '') + '  ' + ISNULL(Soins.step, '') + ' ' + ISNULL(Soins.dent, '') AS Soin FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
+                            (SELECT TOP 1 ISNULL(s2.trt, '') + '  ' + ISNULL(s2.step, '') + ' ' + ISNULL(s2.dent, '') AS Soin FROM Soins s2 WHERE s2.num = Soins.num0) AS Soin,
                             Soins.med,
                             ISNULL(CVR.Total,0) AS Total,
                             Soins.vers,
@@ -311,10 +311,9 @@ Partial Public Class FrmHisto
             Dim StrD1 As Date = D1.ToString(FDT)
             Dim StrD2 As Date = D2.ToString(FDT)
 
-            ' COUNT(codep) is the number of care rows, COUNT(DISTINCT codep) the number of
-            ' patients (not displayed), SUM(vers) the total paid. The INNER JOIN drops rows
-            ' without a matching patient, and there is no vers > 0 condition, so InfosC1 can
-            ' differ from the grid row count.
+            ' COUNT(codep) is the number of care rows (not displayed), COUNT(DISTINCT codep) the
+            ' number of patients shown in InfosC1, SUM(vers) the total paid. The INNER JOIN drops
+            ' rows without a matching patient, and there is no vers > 0 condition.
             SSQL = "SELECT COUNT(Soins.codep) AS Expr1, COUNT(DISTINCT Soins.codep) AS Expr2, SUM(Soins.vers) AS Expr3
                     FROM Soins INNER JOIN Patient ON Soins.codep = Patient.code  
                     WHERE Soins.del=0 
@@ -343,7 +342,7 @@ Partial Public Class FrmHisto
                         ' shows blank rather than 0.
                         If rdr.HasRows Then
                             rdr.Read()
-                            InfosC1.Text = rdr(0).ToString
+                            InfosC1.Text = rdr(1).ToString
                             ' For example, 1234567 becomes "1,234,567", using the current
                             ' culture's group separator.
                             InfosC2.Text = Format(Val(rdr(2).ToString), "#,##")
@@ -485,20 +484,20 @@ Partial Public Class FrmHisto
     Private Sub TxtH3_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtH3.KeyDown
 
         If e.KeyCode = Keys.Enter Then
-            LoadLists()
+            StartLoadHisto()
         End If
 
     End Sub
 
     Private Sub TxtH0_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtH0.KeyDown
         If e.KeyCode = Keys.Enter Then
-            LoadLists()
+            StartLoadHisto()
         End If
     End Sub
 
     Private Sub TxtHist5_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtHist5.KeyDown
         If e.KeyCode = Keys.Enter Then
-            LoadLists()
+            StartLoadHisto()
         End If
     End Sub
 

@@ -31,7 +31,7 @@ Module Module1
             Return True
         Catch ex As Exception
             If con IsNot Nothing Then con.Close()
-            Return False
+            Throw
         End Try
     End Function
     ' CONNEXION SANS LECTURE

@@ -21,4 +21,15 @@ Public Class DbRulesTests
         Fennedex.Module1.SaveFact(3, Today.ToString("yyyy-MM-dd"), "", "", "F3")
         Assert.Equal(4, CInt(Fennedex.Module1.LoadNewFact()))
     End Sub
+
+    ' A query that cannot reach the server hands its own error to the caller, not one of the previous reader.
+    <Fact>
+    Sub UnreachableServerGivesTheConnectionError()
+        Fennedex.PublicVar.DataSRC = "Data Source=127.0.0.1,1;Initial Catalog=G5;User ID=sa;Password=x"
+        Try
+            Assert.Throws(Of System.Data.SqlClient.SqlException)(Function() Fennedex.Module1.PatExist(1))
+        Finally
+            TestDb.Init()
+        End Try
+    End Sub
 End Class

@@ -76,6 +76,24 @@ Public Class HistoTests
         Assert.Equal(2, F.FlexHisto.Rows)
         Assert.Equal("H1 Group One - G" & Tag, F.FlexHisto.TextMatrix(1, 3))
         Assert.Equal("1", F.InfosC1.Text)
+        ' Enter in a date field searches again with the keyword kept: the next month has none of its rows.
+        F.TxtH0.Value = d.AddMonths(1) : F.TxtH3.Value = d.AddMonths(1)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.TxtH3, {New KeyEventArgs(Keys.Enter)})
+        Wait(F)
+        Assert.Equal(1, F.FlexHisto.Rows)
+        Assert.Equal("G" & Tag, F.TxtHist5.Text)
+    End Sub
+
+    ' A later payment of an act shows the care of the act it pays, and its patient counts once.
+    <Fact> Sub H1_PaymentRowShowsTheCareItPays()
+        Dim d As New Date(2033, 6, 6)
+        Dim p = Patient("H1 Pay " & Tag, "", d, 1, "H Couronne", 10000)
+        TestDb.Q("INSERT INTO Soins (codep, dates, typess, trt, vers, med, num0, del) SELECT codep, @p1, typess, '', 5000, med, num, 0 FROM Soins WHERE codep = @p0", p, d.AddDays(1))
+        Dim F = Open()
+        Search(F, d, "H1 Pay " & Tag)
+        Assert.Equal(3, F.FlexHisto.Rows)
+        Assert.StartsWith("H Couronne", F.FlexHisto.TextMatrix(2, 4))
+        Assert.Equal("1", F.InfosC1.Text)
     End Sub
 
     <Fact> Sub H5_DoubleClickOnThePatientOpensItsFile()

@@ -209,7 +209,7 @@ Namespace DicomServer
                         cmd.ExecuteNonQuery()
                     End Using
                 End Using
-            Catch ex As Exception : End Try
+            Catch ex As Exception : Throw : End Try
         End Sub
 
         Private Shared Function ChargerPatientsPourWorklist(filterCode As String, filterNom As String) As DataTable
