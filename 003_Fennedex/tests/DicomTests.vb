@@ -73,6 +73,8 @@ Public Class DicomTests
         Next
         File.WriteAllText(Path.Combine(dir, "info.txt"), "Name: PHANTOM^BALL" & vbLf & "Chart No: 7")
 
+        ' The load's continuation comes back to the UI thread through the forms context, as in the program.
+        System.Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim F As New FrmConeBeam(dir)
         Dim Lbl = Function(n As String) CType(GetType(FrmConeBeam).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F), Label).Text
         F.Show()
