@@ -78,7 +78,7 @@ Public Class HistoTests
         Assert.Equal("1", F.InfosC1.Text)
         ' Enter in a date field searches again with the keyword kept: the next month has none of its rows.
         F.TxtH0.Value = d.AddMonths(1) : F.TxtH3.Value = d.AddMonths(1)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.TxtH3, {New KeyEventArgs(Keys.Enter)})
+        TestDb.CallPrivate(F.TxtH3, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Wait(F)
         Assert.Equal(1, F.FlexHisto.Rows)
         Assert.Equal("G" & Tag, F.TxtHist5.Text)
